@@ -1,0 +1,6 @@
+''' <summary>
+''' Declares no members.
+''' </summary>
+Module _com_hitcheck
+
+End Module

@@ -1,0 +1,8 @@
+Imports Microsoft.DirectX
+
+''' <summary>
+''' Declares no members.
+''' </summary>
+Module _com_physics
+
+End Module

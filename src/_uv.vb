@@ -1,0 +1,6 @@
+''' <summary>
+''' Declares no members.
+''' </summary>
+Module _uv
+
+End Module

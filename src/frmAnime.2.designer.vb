@@ -1,0 +1,49 @@
+Partial Class frmAnime
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents listAnime As System.Windows.Forms.ListBox
+    Friend WithEvents l2 As System.Windows.Forms.Label
+    Friend WithEvents cmbTarget As System.Windows.Forms.ComboBox
+    Friend WithEvents numType0_StartFrame As System.Windows.Forms.NumericUpDown
+    Friend WithEvents l1 As System.Windows.Forms.Label
+    Friend WithEvents btnAdd As System.Windows.Forms.Button
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents gpStart As System.Windows.Forms.GroupBox
+    Friend WithEvents pnlStartType0 As System.Windows.Forms.Panel
+    Friend WithEvents pnlStartType1 As System.Windows.Forms.Panel
+    Friend WithEvents cmbType1_No As System.Windows.Forms.ComboBox
+    Friend WithEvents l3 As System.Windows.Forms.Label
+    Friend WithEvents l6 As System.Windows.Forms.Label
+    Friend WithEvents numType0_ActFrame As System.Windows.Forms.NumericUpDown
+    Friend WithEvents gpList As System.Windows.Forms.GroupBox
+    Friend WithEvents gpParam As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbType1_SE As System.Windows.Forms.ComboBox
+    Friend WithEvents gpAnime As System.Windows.Forms.GroupBox
+    Friend WithEvents btnPlay As System.Windows.Forms.Button
+    Friend WithEvents numFrame_Max As System.Windows.Forms.NumericUpDown
+    Friend WithEvents barFrame As System.Windows.Forms.TrackBar
+    Friend WithEvents pnlMain As System.Windows.Forms.Panel
+    Friend WithEvents picMain_Anime As System.Windows.Forms.PictureBox
+    Friend WithEvents txtName As System.Windows.Forms.TextBox
+    Friend WithEvents btnCopyAdd As System.Windows.Forms.Button
+    Friend WithEvents btnDown As System.Windows.Forms.Button
+    Friend WithEvents btnUp As System.Windows.Forms.Button
+    Friend WithEvents tickAnime As System.Windows.Forms.Timer
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents numWait As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents lblFrame_now As System.Windows.Forms.Label
+    Friend WithEvents lblHelp As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents stHelp As System.Windows.Forms.StatusStrip
+    Friend WithEvents btnNext As System.Windows.Forms.Button
+    Friend WithEvents btnBack As System.Windows.Forms.Button
+    Friend WithEvents btnStop As System.Windows.Forms.Button
+    Friend WithEvents tabType As System.Windows.Forms.TabControl
+    Friend WithEvents tabMove As System.Windows.Forms.TabPage
+    Friend WithEvents pnlSimple As System.Windows.Forms.GroupBox
+    Friend WithEvents chkMove_Simple_Turn As System.Windows.Forms.CheckBox
+    Friend WithEvents numMove_Simple_Size As System.Windows.Forms.NumericUpDown
+    Friend WithEvents l14 As System.Windows.Forms.Label
+    Friend WithEvents numMove_Simple_Speed As System.Windows.Forms.NumericUpDown
+    Friend WithEvents l13 As System.Windows.Forms.Label
+End Class

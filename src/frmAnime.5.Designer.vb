@@ -1,0 +1,51 @@
+Partial Class frmAnime
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents 画像出力ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmbOther_Visible As System.Windows.Forms.ComboBox
+    Friend WithEvents numRotate_Simple_Angle As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents パーツデータ出力ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tabPattern As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents cmbPattern_Stop_Action As System.Windows.Forms.ComboBox
+    Friend WithEvents gpPattern_Play As System.Windows.Forms.GroupBox
+    Friend WithEvents rdPattern_Stop As System.Windows.Forms.RadioButton
+    Friend WithEvents rdPattern_Play As System.Windows.Forms.RadioButton
+    Friend WithEvents gpPattern_No As System.Windows.Forms.GroupBox
+    Friend WithEvents numPattern_No As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents rdPattern_No As System.Windows.Forms.RadioButton
+    Friend WithEvents numPattern_Play_Wait As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents cmbPattern_Play_Action As System.Windows.Forms.ComboBox
+    Friend WithEvents numPattern_Play_StartNo As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents tabColor As System.Windows.Forms.TabPage
+    Friend WithEvents l43 As System.Windows.Forms.Label
+    Friend WithEvents rdColor As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents numColor_A As System.Windows.Forms.NumericUpDown
+    Friend WithEvents chkA As System.Windows.Forms.CheckBox
+    Friend WithEvents chkB As System.Windows.Forms.CheckBox
+    Friend WithEvents numColor_R As System.Windows.Forms.NumericUpDown
+    Friend WithEvents chkG As System.Windows.Forms.CheckBox
+    Friend WithEvents numColor_B As System.Windows.Forms.NumericUpDown
+    Friend WithEvents chkR As System.Windows.Forms.CheckBox
+    Friend WithEvents numColor_G As System.Windows.Forms.NumericUpDown
+    Friend WithEvents btnColor As System.Windows.Forms.Button
+    Friend WithEvents lblColor As System.Windows.Forms.Label
+    Friend WithEvents l18 As System.Windows.Forms.Label
+    Friend WithEvents numMove_Func_b As System.Windows.Forms.NumericUpDown
+    Friend WithEvents l17 As System.Windows.Forms.Label
+    Friend WithEvents numMove_Func_a As System.Windows.Forms.NumericUpDown
+    Friend WithEvents numMove_Func_n_def As System.Windows.Forms.NumericUpDown
+    Friend WithEvents l15 As System.Windows.Forms.Label
+    Friend WithEvents 設定ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 背景クリアをオフにするToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 現在の画像を出力ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents データフォルダを開くToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 素材フォルダを開くToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmAnime
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 上書き保存ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 名前を付けて保存ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnMove_Func_setPos As System.Windows.Forms.Button
+    Friend WithEvents tabMove2 As System.Windows.Forms.TabPage
+    Friend WithEvents gpMove2_Parts As System.Windows.Forms.GroupBox
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents cmbMove2_Parts_Name As System.Windows.Forms.ComboBox
+    Friend WithEvents numMove2_Parts_Speed As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents rdMove2_Parts As System.Windows.Forms.RadioButton
+    Friend WithEvents gpMove2_Dir As System.Windows.Forms.GroupBox
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents numMove2_Direction_HoseiZ As System.Windows.Forms.NumericUpDown
+    Friend WithEvents numMove2_Direction_HoseiY As System.Windows.Forms.NumericUpDown
+    Friend WithEvents numMove2_Direction_HoseiX As System.Windows.Forms.NumericUpDown
+    Friend WithEvents numMove2_Direction_Speed As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents rdMove2_Direction As System.Windows.Forms.RadioButton
+    Friend WithEvents tabMouseMove As System.Windows.Forms.TabPage
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents cmbMouse_Marker As System.Windows.Forms.ComboBox
+    Friend WithEvents btnMouse_Delete As System.Windows.Forms.Button
+    Friend WithEvents listMouse_List As System.Windows.Forms.ListBox
+    Friend WithEvents gpMouse_Pos As System.Windows.Forms.GroupBox
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents numMouse_Z As System.Windows.Forms.NumericUpDown
+    Friend WithEvents numMouse_Y As System.Windows.Forms.NumericUpDown
+    Friend WithEvents numMouse_X As System.Windows.Forms.NumericUpDown
+    Friend WithEvents btnMouse_Add As System.Windows.Forms.Button
+    Friend WithEvents gpMouse3 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnMouse_mul2 As System.Windows.Forms.Button
+    Friend WithEvents btnMouse_div2 As System.Windows.Forms.Button
+    Friend WithEvents gpMouse2 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnMouse_Clear As System.Windows.Forms.Button
+    Friend WithEvents gpMouse1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents chkMouse_Start As System.Windows.Forms.CheckBox
+    Friend WithEvents l54 As System.Windows.Forms.Label
+    Friend WithEvents numMouse_Interval As System.Windows.Forms.NumericUpDown
+    Friend WithEvents chkStartType As System.Windows.Forms.CheckBox
+    Friend WithEvents tabParticle As System.Windows.Forms.TabPage
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,51 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents キャンバス設定ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnCopyAdd As System.Windows.Forms.Button
+    Friend WithEvents 新規作成ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 画像の自動更新ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tickDraw As System.Windows.Forms.Timer
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmbFilter As System.Windows.Forms.ComboBox
+    Friend WithEvents 終了ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents パーツToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 追加ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents コピー追加ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 削除ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ヘルプToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmbDrawPos As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents フォルダ設定ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents データフォルダを開くToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 素材フォルダを開くToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 枠線表示ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 常に表示ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 常に非表示ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 操作中は非表示ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmbTurn As System.Windows.Forms.ComboBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents 対称ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents なしToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 左右対称ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 上下対称ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 上下左右対称ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents chk3d As System.Windows.Forms.CheckBox
+    Friend WithEvents chkText As System.Windows.Forms.CheckBox
+    Friend WithEvents chkPicture As System.Windows.Forms.CheckBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents numZ As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents numAngleY As System.Windows.Forms.NumericUpDown
+    Friend WithEvents numAngleZ As System.Windows.Forms.NumericUpDown
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+End Class
