@@ -1,26 +1,5 @@
 Imports Microsoft.DirectX.DirectInput
 
-Module _com
-    ''' <summary>
-    ''' Used by draw_light_marker: lightSpr supplies the surface, lightSurface is fetched again on
-    ''' each call, and model_light_ya is the arrow drawn into it.
-    ''' </summary>
-    Public lightSpr As DX_SPRITE
-    Public lightSurface As Microsoft.DirectX.Direct3D.Surface
-    Public model_light_ya As DX_MODEL
-    ''' <summary>
-    ''' render_normal and render_save switch Timer2 off while a frame is drawn and back on at the
-    ''' end.
-    ''' </summary>
-    Public Sub setTimerEnable(ByVal sw_enable As Boolean)
-        frmMain.Timer2.Enabled = sw_enable
-    End Sub
-
-    Public Sub mKeyInit()
-
-
-    End Sub
-End Module
 
     Public Enum eSW As Integer
         Key_OFF

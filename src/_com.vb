@@ -490,7 +490,7 @@ Friend Module _com
 
         _data.camera_AngleX = DEF_CAMERA_ANGLE_X
         _data.camera_AngleY = DEF_CAMERA_ANGLE_Y
-        _data.camera_AngleX = DEF_CAMERA_ANGLE_Z
+        _data.camera_AngleZ = DEF_CAMERA_ANGLE_Z
         _data.camera_R = DEF_CAMERA_R
 
         ' Runs after LineVisible is set in either branch.
@@ -564,9 +564,8 @@ Friend Module _com
     ''' <returns>選択したファイルのパス</returns>
     ''' <remarks></remarks>
     Public Function getFilePath_openDialog(ByVal fullPath As String, ByVal filter As String, Optional ByVal filename As String = "")
-        ' ShowDialog's result is ignored, so Cancel returns whatever FileName held: the filename
-        ' argument if one was given, otherwise an empty string. fullPath must be absolute, since
-        ' New Uri throws on a relative or empty path.
+        ' Cancel returns an empty string. fullPath must be absolute, since New Uri throws on a
+        ' relative or empty path.
         Dim fd As New OpenFileDialog
         Dim u As New System.Uri(fullPath)
 
@@ -576,16 +575,15 @@ Friend Module _com
             fd.FileName = filename
         End If
         fd.Filter = filter
-        fd.ShowDialog()
-        getFilePath_openDialog = fd.FileName
+        getFilePath_openDialog = If(fd.ShowDialog() = DialogResult.OK, fd.FileName, "")
 
         fd.Dispose()
 
     End Function
 
     ''' <summary>
-    ''' Same rules as the open dialog: Cancel returns the preset file name or an empty string, and
-    ''' fullPath must be absolute.
+    ''' Same rules as the open dialog: Cancel returns an empty string, and fullPath must be
+    ''' absolute.
     ''' </summary>
     Public Function getFilePath_saveDialog(ByVal fullPath As String, ByVal filter As String, Optional ByVal filename As String = "")
         Dim fd As New SaveFileDialog
@@ -596,8 +594,7 @@ Friend Module _com
             fd.FileName = filename
         End If
         fd.Filter = filter
-        fd.ShowDialog()
-        getFilePath_saveDialog = fd.FileName
+        getFilePath_saveDialog = If(fd.ShowDialog() = DialogResult.OK, fd.FileName, "")
 
         fd.Dispose()
     End Function

@@ -162,7 +162,7 @@ Module _com_render
         End If
         Dim anHit_Parts_No As Integer
         For ii As Integer = 0 To priority.Length - 1 Step 1
-            If Not d(ii).particle_f Then
+            If Not d(priority(ii)).particle_f Then
                 dualLights = priority(ii)
                 draw_parts_sub(d(dualLights), zBuf_model)
             Else

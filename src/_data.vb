@@ -211,6 +211,7 @@ Module _data
                 tmp.scaleZ_hosei_anime = .scaleZ_hosei_anime
                 tmp.particle_f = .particle_f
                 tmp.Memo = .Memo
+                tmp.tempModelType = .tempModelType
                 clone = tmp
             End With
         End Function

@@ -40,9 +40,9 @@ Module _vrt3
             .ZoomZ = 0
 
             If mFile_Exist(.FileName) = True Then
-                .PartsType = ePartsType.Image
+                .PartsType = TYPE_PICTURE
             Else
-                .PartsType = ePartsType.ClipFIle
+                .PartsType = TYPE_TEXT
             End If
 
             .args1 = 0

@@ -158,7 +158,7 @@ Module _vrt6
                         .startType = w4(2)                              '開始タイプ=0:指定フレーム起動=1:他のアニメ開始
                         ' Frame-started tracks keep their frame fields in columns 3 and 4. Other
                         ' tracks move them to 5 and 6. Both layouts put act_type in column 7.
-                        If .startType = E_STARTTYPE.FRAME_S Then
+                        If .startType = START_TYPE_0 Then
                             .type0_StartFrame = w4(3)               '開始フレーム
                             .type0_ActFrame = w4(4)                 '動作フレーム長
                         Else

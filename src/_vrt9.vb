@@ -158,11 +158,11 @@ Module _vrt9
                         ' by "|". Its layout depends on act_type and on the sub-type read first.
                         Dim w2() As String = Split(getArrayData(s, z), "|")
                         Dim z2 As Integer = 0 'start2
-                        ' Old-format actions are read with the move layout.
-                        If .act_type = ACT_TYPE.MOVE Or .act_type = ACT_TYPE.OLD_TYPE Then '---[共通] 座標関連
+                        ' 移動 and 移動2 steps share the move layout.
+                        If .act_type = ACT_MOVE Or .act_type = ACT_MOVE2 Then '---[共通] 座標関連
                             With .type_move
                                 .move_type = getArrayData(w2, z2)
-                                If .move_type = MOVE_TYPE.DEF Then '---絶対値 
+                                If .move_type = MOVE_TYPE_TO Then '---絶対値 
                                     .chk_x = getBooleanFromString(getArrayData(w2, z2))
                                     .chk_y = getBooleanFromString(getArrayData(w2, z2))
                                     .chk_z = getBooleanFromString(getArrayData(w2, z2))
@@ -170,7 +170,7 @@ Module _vrt9
                                     .y = getArrayData(w2, z2)
                                     .z = getArrayData(w2, z2)
 
-                                ElseIf .move_type = MOVE_TYPE.ADD Then '---相対値 
+                                ElseIf .move_type = MOVE_TYPE_ADD Then '---相対値 
                                     .chk_x = getBooleanFromString(getArrayData(w2, z2))
                                     .chk_y = getBooleanFromString(getArrayData(w2, z2))
                                     .chk_z = getBooleanFromString(getArrayData(w2, z2))
@@ -178,7 +178,7 @@ Module _vrt9
                                     .y = getArrayData(w2, z2)
                                     .z = getArrayData(w2, z2)
 
-                                ElseIf .move_type = MOVE_TYPE.SIMPLE Then '---往復
+                                ElseIf .move_type = MOVE_TYPE_SIMPLE Then '---往復
                                     .simple_type = CSng(getArrayData(w2, z2))
                                     .simple_turn = getBooleanFromString(getArrayData(w2, z2))
                                     ' Move reads size, then max, then min. Rotate and scale read
@@ -189,7 +189,7 @@ Module _vrt9
                                     .simple_max = getArrayData(w2, z2)
                                     .simple_min = getArrayData(w2, z2)
 
-                                ElseIf .move_type = MOVE_TYPE.FUNC Then '---関数
+                                ElseIf .move_type = MOVE_TYPE_FUNC Then '---関数
                                     .chk_func_x = getBooleanFromString(getArrayData(w2, z2))
                                     .chk_func_y = getBooleanFromString(getArrayData(w2, z2))
                                     .chk_func_z = getBooleanFromString(getArrayData(w2, z2))
@@ -207,24 +207,24 @@ Module _vrt9
                                     .func_a = getArrayData(w2, z2)
                                     .func_b = getArrayData(w2, z2)
 
-                                ElseIf .move_type = MOVE_TYPE.DIR Then '---方向考慮
+                                ElseIf .move_type = MOVE_TYPE_DIR Then '---方向考慮
 
                                     .direction_speed = getArrayData(w2, z2)
                                     .direction_HoseiX = getArrayData(w2, z2)
                                     .direction_HoseiY = getArrayData(w2, z2)
                                     .direction_HoseiZ = getArrayData(w2, z2)
 
-                                ElseIf .move_type = MOVE_TYPE.FOLLOW Then '---追従
+                                ElseIf .move_type = MOVE_TYPE_PARTS Then '---追従
 
                                     .Parts_Speed = getArrayData(w2, z2)
                                     .Parts_id = getArrayData(w2, z2)
                                 End If
                             End With
 
-                        ElseIf .act_type = ACT_TYPE.ROTATE Then '--- 回転
+                        ElseIf .act_type = ACT_ROTATE Then '--- 回転
                             With .type_rotate
                                 .rotate_type = getArrayData(w2, z2)
-                                If .rotate_type = ROTATE_TYPE.DEF Then '---絶対値 Index=0
+                                If .rotate_type = ROTATE_TYPE_TO Then '---絶対値 Index=0
                                     .chk_x = getBooleanFromString(getArrayData(w2, z2))
                                     .chk_y = getBooleanFromString(getArrayData(w2, z2))
                                     .chk_z = getBooleanFromString(getArrayData(w2, z2))
@@ -232,7 +232,7 @@ Module _vrt9
                                     .y = getArrayData(w2, z2)
                                     .z = getArrayData(w2, z2)
 
-                                ElseIf .rotate_type = ROTATE_TYPE.ADD Then '---相対値 Index=1
+                                ElseIf .rotate_type = ROTATE_TYPE_ADD Then '---相対値 Index=1
                                     .chk_x = getBooleanFromString(getArrayData(w2, z2))
                                     .chk_y = getBooleanFromString(getArrayData(w2, z2))
                                     .chk_z = getBooleanFromString(getArrayData(w2, z2))
@@ -240,7 +240,7 @@ Module _vrt9
                                     .y = getArrayData(w2, z2)
                                     .z = getArrayData(w2, z2)
 
-                                ElseIf .rotate_type = ROTATE_TYPE.SIMPLE Then '---往復 Index=2
+                                ElseIf .rotate_type = ROTATE_TYPE_SIMPLE Then '---往復 Index=2
                                     .simple_type = CSng(getArrayData(w2, z2))
                                     .simple_turn = getBooleanFromString(getArrayData(w2, z2))
                                     .simple_speed = getArrayData(w2, z2)
@@ -250,10 +250,10 @@ Module _vrt9
                                 End If
                             End With
 
-                        ElseIf .act_type = ACT_TYPE.SCALE Then '--- 拡大・縮小
+                        ElseIf .act_type = ACT_SCALE Then '--- 拡大・縮小
                             With .type_scale
                                 .scale_type = getArrayData(w2, z2)
-                                If .scale_type = SCALE_TYPE.DEF Then '---絶対値 Index=0
+                                If .scale_type = SCALE_TYPE_TO Then '---絶対値 Index=0
                                     .chk_x = getBooleanFromString(getArrayData(w2, z2))
                                     .chk_y = getBooleanFromString(getArrayData(w2, z2))
                                     .chk_z = getBooleanFromString(getArrayData(w2, z2))
@@ -261,7 +261,7 @@ Module _vrt9
                                     .y = getArrayData(w2, z2)
                                     .z = getArrayData(w2, z2)
 
-                                ElseIf .scale_type = SCALE_TYPE.ADD Then '---相対値 Index=1
+                                ElseIf .scale_type = SCALE_TYPE_ADD Then '---相対値 Index=1
                                     .chk_x = getBooleanFromString(getArrayData(w2, z2))
                                     .chk_y = getBooleanFromString(getArrayData(w2, z2))
                                     .chk_z = getBooleanFromString(getArrayData(w2, z2))
@@ -269,7 +269,7 @@ Module _vrt9
                                     .y = getArrayData(w2, z2)
                                     .z = getArrayData(w2, z2)
 
-                                ElseIf .scale_type = SCALE_TYPE.SIMPLE Then '--- 往復 Index=2
+                                ElseIf .scale_type = SCALE_TYPE_SIMPLE Then '--- 往復 Index=2
                                     .simple_type = CSng(getArrayData(w2, z2))
                                     .simple_turn = getBooleanFromString(getArrayData(w2, z2))
                                     .simple_speed = getArrayData(w2, z2)
@@ -279,7 +279,7 @@ Module _vrt9
                                 End If
                             End With
 
-                        ElseIf .act_type = ACT_TYPE.PATTERN Then ' --- パターン
+                        ElseIf .act_type = ACT_PATTERN Then ' --- パターン
                             With .type_pattern
                                 .type = getArrayData(w2, z2)
                                 ' For any other pattern type, no further fields are read.
@@ -294,10 +294,10 @@ Module _vrt9
                                 End If
                             End With
 
-                        ElseIf .act_type = ACT_TYPE.COLOR Then '--- 色・透明度
+                        ElseIf .act_type = ACT_COLOR Then '--- 色・透明度
                             With .type_color
                                 .color_type = getArrayData(w2, z2)
-                                If .color_type = COLOR_TYPE.DEF Then '---絶対値 Index=0
+                                If .color_type = COLOR_TYPE_TO Then '---絶対値 Index=0
                                     ' The integer becomes Boolean when assigned: 0 gives False and
                                     ' any other value gives True.
                                     .chk_a = CInt(getArrayData(w2, z2)) 'Integer To Boolean
@@ -308,7 +308,7 @@ Module _vrt9
                                 End If
                             End With
 
-                        ElseIf .act_type = ACT_TYPE.MOUSE_MOVE Then '--- マウス操作
+                        ElseIf .act_type = ACT_MOUSE Then '--- マウス操作
                             With .type_mouse
                                 ' Every "|" entry is one path point written as "x;y;z". Empty
                                 ' entries, such as one after a trailing "|", are skipped. A point
@@ -326,7 +326,7 @@ Module _vrt9
                                 Next
                             End With
 
-                        ElseIf .act_type = ACT_TYPE.PARTICLE Then
+                        ElseIf .act_type = ACT_PARTICLE Then
                             With .type_particle
 
                                 .Particle_Type = getArrayData(w2, z2)
@@ -352,7 +352,7 @@ Module _vrt9
                                 .AngType = getArrayData(w2, z2)
                             End With
 
-                        ElseIf .act_type = ACT_TYPE.EFFECT Then '--- エフェクト
+                        ElseIf .act_type = ACT_EFFECT Then '--- エフェクト
                             With .type_effect
                                 .shader_no = getArrayData(w2, z2)
                                 .target = getArrayData(w2, z2)
@@ -381,7 +381,7 @@ Module _vrt9
 
                             End With
 
-                        ElseIf .act_type = ACT_TYPE.OTHER Then '--- その他
+                        ElseIf .act_type = ACT_OTHER Then '--- その他
 
                             With .type_other
                                 .type = getArrayData(w2, z2)

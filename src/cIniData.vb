@@ -15,22 +15,6 @@ Class cIniData
         ByVal lpFileName As String) _
         As Integer
 
-    Public Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" ( _
-        ByVal lpApplicationName As String, _
-        ByVal lpKeyName As String, _
-        ByVal lpDefault As String, _
-        ByVal lpReturnedString As String, _
-        ByVal nSize As Integer, _
-        ByVal lpFileName As String) _
-        As Integer
-
-    Public Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" ( _
-        ByVal lpApplicationName As String, _
-        ByVal lpKeyName As String, _
-        ByVal lpString As String, _
-        ByVal lpFileName As String) _
-        As Integer
-
     Public Sub New(ByVal _filename As String, ByVal _section As String)
         filename = _filename
         section = _section

@@ -32,13 +32,13 @@ Partial Public Class frmAnime
             ' Radio buttons raise CheckedChanged on both the button losing the check and the one
             ' gaining it, so this runs twice per switch and the checked button decides the type.
             If rdRotate_To.Checked = True Then
-                .rotate_type = ENUM_ANIME_ROTATE.to
+                .rotate_type = ROTATE_TYPE_TO
             End If
             If rdRotate_Add.Checked = True Then
-                .rotate_type = ENUM_ANIME_ROTATE.add
+                .rotate_type = ROTATE_TYPE_ADD
             End If
             If rdRotate_Simple.Checked = True Then
-                .rotate_type = ENUM_ANIME_ROTATE.simple
+                .rotate_type = ROTATE_TYPE_SIMPLE
             End If
 
             .chk_x = chkRotate_X.Checked
@@ -51,7 +51,7 @@ Partial Public Class frmAnime
 
             ' The combo lists different choices for 3D and 2D parts, so its index is mapped to the
             ' stored type number through the table for the part's kind.
-            If data_ani_draw(anime(id).parts_no).PartsType = PARTS_TYPE.TYPE_3D Then
+            If data_ani_draw(anime(id).parts_no).PartsType = TYPE_3D Then
                 .simple_type = link_Rotate_Simple_3D.getNo_fromSubID(cmbRotate_Simple.SelectedIndex)
             Else
                 .simple_type = link_Rotate_Simple_2D.getNo_fromSubID(cmbRotate_Simple.SelectedIndex)
@@ -98,13 +98,13 @@ Partial Public Class frmAnime
 
         With anime(id).type_scale
             If rdScale_To.Checked = True Then
-                .scale_type = ENUM_ANIME_SCALE.to
+                .scale_type = SCALE_TYPE_TO
             End If
             If rdScale_Add.Checked = True Then
-                .scale_type = ENUM_ANIME_SCALE.add
+                .scale_type = SCALE_TYPE_ADD
             End If
             If rdScale_Simple.Checked = True Then
-                .scale_type = ENUM_ANIME_SCALE.simple
+                .scale_type = SCALE_TYPE_SIMPLE
             End If
 
             .chk_x = chkScale_X.Checked
@@ -117,7 +117,7 @@ Partial Public Class frmAnime
 
             ' The combo index is mapped through the 3D or 2D table to match the part's kind, as in
             ' the rotate handler.
-            If data_ani_draw(anime(id).parts_no).PartsType = PARTS_TYPE.TYPE_3D Then
+            If data_ani_draw(anime(id).parts_no).PartsType = TYPE_3D Then
                 .simple_type = link_Scale_Simple_3D.getNo_fromSubID(cmbScale_Simple.SelectedIndex)
             Else
                 .simple_type = link_Scale_Simple_2D.getNo_fromSubID(cmbScale_Simple.SelectedIndex)
@@ -155,13 +155,13 @@ Partial Public Class frmAnime
 
         With anime(id).type_pattern
             If rdPattern_Play.Checked Then
-                .type = ENUM_ANIME_PATTERN.play
+                .type = PATTERN_TYPE_PLAY
             End If
             If rdPattern_Stop.Checked Then
-                .type = ENUM_ANIME_PATTERN.stop
+                .type = PATTERN_TYPE_STOP
             End If
             If rdPattern_No.Checked Then
-                .type = ENUM_ANIME_PATTERN.no
+                .type = PATTERN_TYPE_NO
             End If
 
             .play_startNo = numPattern_Play_StartNo.Value
@@ -272,7 +272,7 @@ Partial Public Class frmAnime
 
             Dim parts_no As Integer = anime(id).parts_no
             ' A 2D part has no depth, so only its Z field is locked.
-            If _data.data(parts_no).PartsType = PARTS_TYPE.TYPE_3D Then
+            If _data.data(parts_no).PartsType = TYPE_3D Then
                 numMouse_X.Enabled = True
                 numMouse_Y.Enabled = True
                 numMouse_Z.Enabled = True
@@ -474,7 +474,7 @@ end_sub:
         If id < 0 Then Exit Sub
 
         With anime(id).type_color
-            .color_type = enum_color.color
+            .color_type = COLOR_TYPE_TO
             .chk_a = chkA.Checked
             .chk_r = chkR.Checked
             .chk_g = chkG.Checked
@@ -549,7 +549,7 @@ end_sub:
 #End Region
 
 #Region "Other"
-    Private Sub rdOther_TypeVisible_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdOther_TypeVisible_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdOther_TypeVisible.CheckedChanged
 
         If Not formEnable Then Exit Sub
 
@@ -557,19 +557,19 @@ end_sub:
         If id < 0 Then Exit Sub
 
         With anime(id).type_other
-            .type = ENUM_ANIME_OTHER.visible
+            .type = OTHER_TYPE_VISIBLE
 
             setFormEnable()
         End With
     End Sub
 
-    Private Sub rdOther_TypeMemo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdOther_TypeMemo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdOther_TypeMemo.CheckedChanged
         If Not formEnable Then Exit Sub
         Dim id As Integer = listAnime.SelectedIndex
         If id < 0 Then Exit Sub
 
         With anime(id).type_other
-            .type = ENUM_ANIME_OTHER.memo
+            .type = OTHER_TYPE_MEMO
             setFormEnable()
         End With
     End Sub
@@ -586,7 +586,7 @@ end_sub:
         End With
     End Sub
 
-    Private Sub txtOther_MemoText_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtOther_MemoText_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtOther_MemoText.TextChanged
         If Not formEnable Then Exit Sub
         Dim id As Integer = listAnime.SelectedIndex
         If id < 0 Then Exit Sub
@@ -603,23 +603,23 @@ end_sub:
 
     End Sub
 
-    Private Sub rdOther_MemoSet_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdOther_MemoSet_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdOther_MemoSet.CheckedChanged
         If Not formEnable Then Exit Sub
         Dim id As Integer = listAnime.SelectedIndex
         If id < 0 Then Exit Sub
-        anime(id).type_other.memoType = ENUM_ANIME_OTHER.memoType_set
+        anime(id).type_other.memoType = OTHER_MEMO_TYPE_SET
 
     End Sub
 
-    Private Sub rdOther_MemoAdd_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdOther_MemoAdd_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdOther_MemoAdd.CheckedChanged
         If Not formEnable Then Exit Sub
         Dim id As Integer = listAnime.SelectedIndex
         If id < 0 Then Exit Sub
-        anime(id).type_other.memoType = ENUM_ANIME_OTHER.memoType_add
+        anime(id).type_other.memoType = OTHER_MEMO_TYPE_ADD
     End Sub
 
 
-    Private Sub chkOther_target_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkOther_target_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkOther_target.CheckedChanged
         If formEnable = False Then Exit Sub
         Dim id As Integer = listAnime.SelectedIndex
         If id < 0 Then Exit Sub
@@ -627,16 +627,16 @@ end_sub:
             ' Turning target on also resets the start frame to 1 and the act frame to 0. These
             ' writes happen with formEnable on, so those controls' own handlers run.
             If chkOther_target.Checked = False Then
-                .memoIsTarget = ENUM_ANIME_OTHER.memoIsTarget_OFF
+                .memoIsTarget = OTHER_MEMO_TARGET_OFF
             Else
-                .memoIsTarget = ENUM_ANIME_OTHER.memoIsTarget_ON
+                .memoIsTarget = OTHER_MEMO_TARGET_ON
                 numType0_StartFrame.Value = 1
                 numType0_ActFrame.Value = 0
             End If
         End With
     End Sub
 
-    Private Sub numOther_TargetFrame_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub numOther_TargetFrame_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles numOther_TargetFrame.ValueChanged
         If formEnable = False Then Exit Sub
         Dim id As Integer = listAnime.SelectedIndex
         If id < 0 Then Exit Sub
@@ -657,16 +657,16 @@ end_sub:
 
         ' From stop, playback starts over at frame 1. From the paused state (restart), it resumes
         ' with no redraw. While playing or waiting to play, the press pauses.
-        If anime_state = ENUM_ANIME_STATE.stop Then
+        If anime_state = ANIME_STOP Then
             Call mAnime_start()
 
-        ElseIf anime_state = ENUM_ANIME_STATE.restart Then
+        ElseIf anime_state = ANIME_PAUSE Then
             Call mAnime_restart()
 
-        ElseIf anime_state = ENUM_ANIME_STATE.play Then
+        ElseIf anime_state = ANIME_PLAYING Then
             Call mAnime_pause()
 
-        ElseIf anime_state = ENUM_ANIME_STATE.play_standby Then
+        ElseIf anime_state = ANIME_PLAYING Then
             Call mAnime_pause()
 
         End If
@@ -680,7 +680,7 @@ end_sub:
         ' Playback waits in play_standby. Only frame 1 is drawn here.
         XZ_Line = 0
 
-        anime_state = ENUM_ANIME_STATE.play_standby
+        anime_state = ANIME_PLAYING
         btnPlay.BackgroundImage = My.Resources.ani_pause
 
         frmAnime_m.createFrame(1)
@@ -688,7 +688,7 @@ end_sub:
     End Sub
     Private Sub mAnime_restart()
         XZ_Line = 0
-        anime_state = ENUM_ANIME_STATE.play_standby
+        anime_state = ANIME_PLAYING
         btnPlay.BackgroundImage = My.Resources.ani_pause
     End Sub
 
@@ -704,7 +704,7 @@ end_sub:
     Private Sub mAnime_pause()
         btnPlay.BackgroundImage = My.Resources.ani_play
         ' Pausing leaves the state at restart, so the next Play resumes rather than restarts.
-        anime_state = ENUM_ANIME_STATE.restart
+        anime_state = ANIME_PAUSE
     End Sub
 
     Private Sub btnStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStop.Click
@@ -716,7 +716,7 @@ end_sub:
         ' w_XZ_Line.
         XZ_Line = CInt(w_XZ_Line)
         btnPlay.BackgroundImage = My.Resources.ani_play
-        anime_state = ENUM_ANIME_STATE.stop
+        anime_state = ANIME_STOP
         backClear_f = True
 
         '1フレできれいにさせてあげる
@@ -731,17 +731,17 @@ end_sub:
 
     Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
         XZ_Line = 0
-        anime_state = ENUM_ANIME_STATE.restart
+        anime_state = ANIME_PAUSE
         ' A frame below 1 is first raised to 1. The step is 1 + frame_skip, so frame 5 with a skip
         ' of 2 goes to 8.
         If frame < 1 Then frame = 1
         frame += (1 + frame_skip)
-        ' At or past frame_max, the end action either clamps to the last frame or wraps to 1.
-        ' Other end actions leave the frame past the maximum.
-        If frame >= frame_max Then
-            If anime_endAction = ANIME_END.ACT_LASTFRAME Then
+        ' Past frame_max, as in playback, the end action either clamps to the last frame or wraps
+        ' to 1. Other end actions leave the frame past the maximum.
+        If frame > frame_max Then
+            If anime_endAction = ANIME_END_STOP Then
                 frame = frame_max
-            ElseIf anime_endAction = ANIME_END.ACT_START Then
+            ElseIf anime_endAction = ANIME_END_LOOP Then
                 frame = 1
             End If
         End If
@@ -757,12 +757,12 @@ end_sub:
     Private Sub btnBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
         XZ_Line = 0
         ' Stepping leaves the state at restart, so Play resumes from the frame reached.
-        anime_state = ENUM_ANIME_STATE.restart
+        anime_state = ANIME_PAUSE
         ' A frame past the maximum is first brought back by the end action, then stepped back.
         If frame > frame_max Then
-            If anime_endAction = ANIME_END.ACT_LASTFRAME Then
+            If anime_endAction = ANIME_END_STOP Then
                 frame = frame_max
-            ElseIf anime_endAction = ANIME_END.ACT_START Then
+            ElseIf anime_endAction = ANIME_END_LOOP Then
                 frame = 1
             End If
 
@@ -772,7 +772,7 @@ end_sub:
         ' mAnime_start. Example: frame 3 with a skip of 1 gives 1.
         If frame <= 1 Then
             frame = 1
-            anime_state = ENUM_ANIME_STATE.stop
+            anime_state = ANIME_STOP
         End If
         frmAnime_m.createFrame(frame)
 
@@ -828,7 +828,7 @@ end_sub:
         End If
 
         ' Clicks change the step only while playback is stopped.
-        If anime_state = ENUM_ANIME_STATE.stop Then
+        If anime_state = ANIME_STOP Then
 
             moving_id = id
             moving_S = e.Location
@@ -841,7 +841,7 @@ end_sub:
 
                     ' A 3D part keeps its current move target, since the click has no depth. A 2D
                     ' part takes the click as X and Y and keeps its Z.
-                    If _data.data(part_no).PartsType = PARTS_TYPE.TYPE_3D Then
+                    If _data.data(part_no).PartsType = TYPE_3D Then
                         moving_DEF = New Vector3(.type_move.x, .type_move.y, .type_move.z)
                         v = moving_DEF
                     Else
@@ -867,7 +867,7 @@ end_sub:
                     .type_rotate.chk_z = True
                 ElseIf .isScaleTypeTo Then
                     'ズーム
-                    parts_zoom_S = New Vector3(.type_scale.x, .type_scale.y, 0)
+                    parts_zoom_S = New Vector3(.type_scale.x, .type_scale.y, .type_scale.z)
 
                     .type_scale.chk_x = True
                     .type_scale.chk_y = True
@@ -880,7 +880,7 @@ end_sub:
                 ElseIf .isParticle Then
 
                     '座標移動
-                    If _data.data(part_no).PartsType = PARTS_TYPE.TYPE_3D Then
+                    If _data.data(part_no).PartsType = TYPE_3D Then
                         moving_DEF = New Vector3(.type_particle.X, .type_particle.Y, .type_particle.Z)
                         v = moving_DEF
                     Else

@@ -432,7 +432,7 @@ Partial Public Class frmAnime
 
     End Sub
 
-    Private Sub numSkip_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub numSkip_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles numSkip.ValueChanged
         If formEnable = True Then
 
             formEnable = False
@@ -521,7 +521,7 @@ Partial Public Class frmAnime
 
             _com.setTimerEnable(False)
             dest = New Rectangle(0, 0, _data.screenW, _data.screenH)
-            DD.NewSurface(outSuf, w, h)
+            DD.NewSurface(outSuf, w, h, Pool.Default)
             src = New Rectangle(0, 0, w, h)
             ' Copies the screenW x screenH area of the main surface into a w x h surface with
             ' point filtering, so sizes that differ are scaled without smoothing.
@@ -609,7 +609,7 @@ Partial Public Class frmAnime
     '============================================
     ' エフェクト
 
-    Private Sub cmbEffect_Target_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cmbEffect_Target_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbEffect_Target.SelectedIndexChanged
         If formEnable = False Then Exit Sub
         Dim id As Integer = listAnime.SelectedIndex
 
@@ -655,7 +655,7 @@ Partial Public Class frmAnime
 
     End Sub
 
-    Private Sub cmbParticle_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cmbParticle_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbParticle.SelectedIndexChanged
 
         If Me.formEnable = False Then Exit Sub
 
@@ -675,7 +675,7 @@ Partial Public Class frmAnime
 
     End Sub
 
-    Private Sub cmbEffectType_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cmbEffectType_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbEffectType.SelectedIndexChanged
         If Me.formEnable = False Then Exit Sub
 
         Dim id As Integer = listAnime.SelectedIndex
@@ -746,7 +746,7 @@ Partial Public Class frmAnime
 
     End Sub
 
-    Private Sub コピーToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub コピーToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles コピーToolStripMenuItem.Click
         Clipboard.SetText(lblHelp.Text)
 
     End Sub

@@ -60,7 +60,7 @@ Module frmAnime_7_Mouse
                 frmAnime_m.data_ani_draw(id).Y = v.Y
                 frmAnime_m.data_ani_draw(id).Z = v.Z
                 ani.w_simple_int += 1
-                If ani.w_simple_int >= .orbit.Count Then ani.state = PROC_STATE_END
+                If ani.w_simple_int >= .orbit.Count Then ani.state = 2
             End If
         End With
     End Sub

@@ -935,10 +935,10 @@ Module frmAnimeOut_m
                             ret = ret & .Name
 
                         Case ePARAM.PARTS_FOLDER_FILENAME
-                            ' AVI parts are written relative to model_path and all other parts
+                            ' 3D parts are written relative to model_path and all other parts
                             ' relative to sozai_path. Both paths are made relative to the startup
                             ' folder and given a leading "\".
-                            If .PartsType = _drawType.AVI Then
+                            If .PartsType = TYPE_3D Then
                                 ' 2009.6.9 Update
                                 ret = ret & "\" & _com.getRelativePath(_data.model_path, Application.StartupPath) & "\" & .FileName
                             Else
@@ -1035,13 +1035,13 @@ Module frmAnimeOut_m
                             ret = ret & .Transparent.B
 
                         Case ePARAM.PARTS_WIDTH     '2007.8.25
-                            ' A part with no bitmap, or an AVI part, reports a size of 0. It still
+                            ' A part with no bitmap, or a 3D part, reports a size of 0. It still
                             ' goes through checkDecimal, so 0 with two places is written as
                             ' "0.00".
                             If .bmp Is Nothing Then
                                 ret = ret & checkDecimal(0) ' 2008.1.7
                             Else
-                                If .PartsType = _drawType.AVI Then
+                                If .PartsType = TYPE_3D Then
                                     ret = ret & checkDecimal(0) ' 2008.1.7
                                 Else
                                     ret = ret & checkDecimal(.getWidth) ' 2008.1.7
@@ -1052,7 +1052,7 @@ Module frmAnimeOut_m
                             If .bmp Is Nothing Then
                                 ret = ret & checkDecimal(0) ' 2008.1.7
                             Else
-                                If .PartsType = _drawType.AVI Then
+                                If .PartsType = TYPE_3D Then
                                     ret = ret & checkDecimal(0) ' 2008.1.7
                                 Else
                                     ret = ret & checkDecimal(.getHeight) ' 2008.1.7
@@ -1205,7 +1205,7 @@ Module frmAnimeOut_m
                             ret = ret & .PartsType
 
                         Case ePARAM.DATA_FILENAME
-                            If .PartsType = _drawType.AVI Then
+                            If .PartsType = TYPE_3D Then
                                 ' 2009.6.9 Update
                                 ret = ret & "\" & _com.getRelativePath(_data.model_path, Application.StartupPath) & "\" & .FileName
                             Else
@@ -1223,7 +1223,7 @@ Module frmAnimeOut_m
                             If .bmp Is Nothing Then
                                 ret = ret & checkDecimal(0) ' 2008.1.7
                             Else
-                                If .PartsType = _drawType.AVI Then
+                                If .PartsType = TYPE_3D Then
                                     ret = ret & checkDecimal(0) ' 2008.1.7 
                                 Else
                                     ret = ret & checkDecimal(.getWidth) ' 2008.1.7 
@@ -1234,7 +1234,7 @@ Module frmAnimeOut_m
                             If .bmp Is Nothing Then
                                 ret = ret & checkDecimal(0) ' 2008.1.7
                             Else
-                                If .PartsType = _drawType.AVI Then
+                                If .PartsType = TYPE_3D Then
                                     ret = ret & checkDecimal(0) ' 2008.1.7
                                 Else
                                     ret = ret & checkDecimal(.getHeight) ' 2008.1.7 

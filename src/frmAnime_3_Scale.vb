@@ -240,8 +240,8 @@ Module frmAnime_3_Scale
 
                     Dim sngZoom As Single = .ZoomX + (mScale_get_UP(f, _ani) * turnNo)
                     .ZoomX = getRange(sngZoom, min, max, turn)
-                    .ZoomY = sngZoom * def_WH_chk
-                    .ZoomZ = sngZoom * def_DH_chk
+                    .ZoomY = .ZoomX * def_WH_chk
+                    .ZoomZ = .ZoomX * def_DH_chk
 
                 Case SCALE_SIMPLE_3D_UP_X
                     '-------------------------------------------------------------

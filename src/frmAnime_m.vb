@@ -942,7 +942,7 @@ Module frmAnime_m
 
             'レンダリング開始
             If Not DD.Begin() Then
-                setTimerEnable(True)
+                setTimerEnable_Anime(True)
                 Exit Sub
 
             End If

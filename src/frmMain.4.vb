@@ -204,7 +204,7 @@ Partial Public Class frmMain
         ' These flags track which modifier keys are held. They are cleared only in KeyUp, so a key
         ' released while another window has focus stays set.
         If e.KeyCode = Keys.ControlKey Then ctrl = True
-        If e.KeyCode = Keys.Alt Then alt = True
+        If e.KeyCode = Keys.Menu Then alt = True
         If e.KeyCode = Keys.ShiftKey Then shift = True
         If e.KeyCode = Keys.Escape Then
             ' Escape closes through FormClosing, so the unsaved-changes prompt still appears.
@@ -214,7 +214,7 @@ Partial Public Class frmMain
 
     Private Sub frmMain_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         If e.KeyCode = Keys.ControlKey Then ctrl = False
-        If e.KeyCode = Keys.Alt Then alt = False
+        If e.KeyCode = Keys.Menu Then alt = False
         If e.KeyCode = Keys.ShiftKey Then shift = False
     End Sub
 

@@ -628,7 +628,7 @@ Partial Public Class frmMain
         Dim col As Color = _data.data(id).MainColor
 
         ' Both branches pick DEF_PICTURE_COLOR, so the part's previous color is always replaced.
-        If _data.data(id).PartsType = _data.PARTS_TYPE.None Then
+        If _data.data(id).PartsType = TYPE_NONE Then
             col = DEF_PICTURE_COLOR
         Else
             col = DEF_PICTURE_COLOR
@@ -644,14 +644,14 @@ Partial Public Class frmMain
         _data.data(id).MainColor = col
 
         '種類設定
-        _data.data(id).PartsType = _data.PARTS_TYPE.Picture
+        _data.data(id).PartsType = TYPE_PICTURE
 
         '中心座標
         _data.data(id).X = _data.screenW / 2
         ' Centres the part on the canvas, so an 800x600 canvas gives X 400 and Y 300.
         _data.data(id).Y = _data.screenH / 2
 
-        _data.data(id).DrawType = DRW_TYPE.Color_and_Texture
+        _data.data(id).DrawType = 1
 
         'フォーム上のデータをリロード
         setFormData(id)
@@ -682,7 +682,7 @@ Partial Public Class frmMain
 
         ' If the part is already text, the form is simply refilled, which puts the check box back
         ' to its stored state.
-        If _data.data(id).PartsType = _data.PARTS_TYPE.Text Then
+        If _data.data(id).PartsType = TYPE_TEXT Then
             setFormData(id)
 
             Exit Sub
@@ -691,7 +691,7 @@ Partial Public Class frmMain
 
         Dim col As Color = _data.data(id).MainColor
 
-        If _data.data(id).PartsType = _data.PARTS_TYPE.None Then
+        If _data.data(id).PartsType = TYPE_NONE Then
             col = DEF_TEXT_COLOR
         Else
             col = DEF_TEXT_COLOR
@@ -704,13 +704,13 @@ Partial Public Class frmMain
         _data.data(id).Priority = priority
         _data.data(id).MainColor = col
 
-        _data.data(id).PartsType = _data.PARTS_TYPE.Text
+        _data.data(id).PartsType = TYPE_TEXT
 
         'テキストのデフォルト値
         '中心座標
         _data.data(id).X = _data.screenW / 2
         _data.data(id).Y = _data.screenH / 2
-        _data.data(id).DrawType = DRW_TYPE.Color_and_Texture
+        _data.data(id).DrawType = 1
 
 
         'フォーム上のデータをリロード
@@ -746,10 +746,10 @@ Partial Public Class frmMain
         ' A part that is already a model keeps all its data, and the 3D window is just opened
         ' again. Otherwise the part is rebuilt with DrawColor set and chkDrawColor on. MainColor
         ' keeps the stData default.
-        If Not _data.data(id).PartsType = _data.PARTS_TYPE.Model Then
+        If Not _data.data(id).PartsType = TYPE_3D Then
             Dim col As Color = _data.data(id).MainColor
 
-            If _data.data(id).PartsType = _data.PARTS_TYPE.None Then
+            If _data.data(id).PartsType = TYPE_NONE Then
                 col = DEF_3D_COLOR
             Else
                 col = DEF_3D_COLOR
@@ -760,7 +760,7 @@ Partial Public Class frmMain
             _data.data(id) = New _data.stData(_data.data(id).Name)
             _data.data(id).Priority = priority
 
-            _data.data(id).PartsType = _data.PARTS_TYPE.Model
+            _data.data(id).PartsType = TYPE_3D
 
             _data.data(id).DrawColor = col
             _data.data(id).chkDrawColor = True
@@ -856,7 +856,7 @@ Partial Public Class frmMain
 
         ' A negative id is treated as a part of type None.
         If id < 0 Then
-            partstype = _data.PARTS_TYPE.None
+            partstype = TYPE_NONE
         Else
             partstype = _data.data(id).PartsType
         End If
@@ -865,7 +865,7 @@ Partial Public Class frmMain
         ' their guard instead of rebuilding the part.
         formEnable = False
 
-        If partstype = _data.PARTS_TYPE.None Then
+        If partstype = TYPE_NONE Then
 
             chkPicture.Checked = False
             chkText.Checked = False
@@ -901,7 +901,7 @@ Partial Public Class frmMain
             txtFileName.Enabled = False
             txtName.Enabled = False
 
-        ElseIf partstype = _data.PARTS_TYPE.Picture Then
+        ElseIf partstype = TYPE_PICTURE Then
 
             chkPicture.Checked = True
             chkText.Checked = False
@@ -945,7 +945,7 @@ Partial Public Class frmMain
             txtName.Enabled = True
 
 
-        ElseIf partstype = _data.PARTS_TYPE.Text Then
+        ElseIf partstype = TYPE_TEXT Then
 
             chkPicture.Checked = False
             chkText.Checked = True
@@ -988,7 +988,7 @@ Partial Public Class frmMain
             txtFileName.Enabled = True
             txtName.Enabled = True
 
-        ElseIf partstype = _data.PARTS_TYPE.Model Then
+        ElseIf partstype = TYPE_3D Then
 
             If _data.data(id).plateTexture Is Nothing Then
 
@@ -1106,16 +1106,16 @@ Partial Public Class frmMain
 
 
         ' When more than one box is checked, the later checks win: Picture over Text over Model.
-        Dim ptype As Integer = _data.PARTS_TYPE.None
+        Dim ptype As Integer = TYPE_NONE
 
         If chk3d.Checked Then
-            ptype = _data.PARTS_TYPE.Model
+            ptype = TYPE_3D
         End If
         If chkText.Checked Then
-            ptype = _data.PARTS_TYPE.Text
+            ptype = TYPE_TEXT
         End If
         If chkPicture.Checked Then
-            ptype = _data.PARTS_TYPE.Picture
+            ptype = TYPE_PICTURE
         End If
 
         Return ptype
@@ -1132,14 +1132,14 @@ Partial Public Class frmMain
         With _data.data(id)
 
             ' A type that matches none of the known values leaves PartsType unchanged.
-            If type = _data.PARTS_TYPE.None Then
-                .PartsType = _data.PARTS_TYPE.None
-            ElseIf type = _data.PARTS_TYPE.Picture Then
-                .PartsType = _data.PARTS_TYPE.Picture
-            ElseIf type = _data.PARTS_TYPE.Text Then
-                .PartsType = _data.PARTS_TYPE.Text
-            ElseIf type = _data.PARTS_TYPE.Model Then
-                .PartsType = _data.PARTS_TYPE.Model
+            If type = TYPE_NONE Then
+                .PartsType = TYPE_NONE
+            ElseIf type = TYPE_PICTURE Then
+                .PartsType = TYPE_PICTURE
+            ElseIf type = TYPE_TEXT Then
+                .PartsType = TYPE_TEXT
+            ElseIf type = TYPE_3D Then
+                .PartsType = TYPE_3D
             End If
 
         End With

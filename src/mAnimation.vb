@@ -142,8 +142,8 @@ Public Module mAnimation
 
     Public Sub mAni_SetDirection(ByRef stDirection As stAniDirection, ByRef eDirection As eAniDirection)
         Select Case (eDirection)
-            ' Only L_R_UD is handled; other values leave stDirection unchanged.
-            Case eAniDirection.L_R_UD
+            ' Only DLRU is handled; other values leave stDirection unchanged.
+            Case eAniDirection.DLRU
                 stDirection.D = 0
                 stDirection.L = 1
                 stDirection.R = 2

@@ -6,12 +6,12 @@ Module mMouseControl_Anime
 
     '// マウスコントロール 操作フレーム
     Public Sub mMC_Anime_Pos(ByRef d As stData)
-        ' The new position is the value at drag start plus the mouse travel. Lights move 1/100 per
-        ' pixel with Y inverted, so dragging a light 250 px right and 100 px down adds 2.5 to X
+        ' The new position is the value at drag start plus the mouse travel. 3D parts move 1/100 per
+        ' pixel with Y inverted, so dragging a 3D part 250 px right and 100 px down adds 2.5 to X
         ' and takes 1 from Y.
         Dim t_mx As Single = d.X
         Dim t_my As Single = d.Y
-        If d.PartsType = ePartsTtpe.Light Then
+        If d.PartsType = TYPE_3D Then
             d.X = moving_DEF.X + (moving_E.X - moving_S.X) / 100
             d.Y = moving_DEF.Y + -((moving_E.Y - moving_S.Y) / 100)
         Else
@@ -31,28 +31,28 @@ Module mMouseControl_Anime
     End Sub
     '座標操作 (z)
     Public Sub mMC_Anime_PosZ(ByRef d As stData)
-        ' A vertical drag sets Z; for a light, dragging up 100 px adds 1.
+        ' A vertical drag sets Z; for a 3D part, dragging up 100 px adds 1.
         Dim t_mx As Single = d.Z
-        If d.PartsType = ePartsTtpe.Light Then
+        If d.PartsType = TYPE_3D Then
             d.Z = moving_DEF.Z + -((moving_E.Y - moving_S.Y) / 100)
         Else
             d.Z = moving_DEF.Z + (moving_E.Y - moving_S.Y)
         End If
         t_mx = d.Z - t_mx
-        ' The same Z change goes to the other selected entries of the same kind, lights only with
-        ' lights; the first selected index is skipped.
+        ' The same Z change goes to the other selected entries of the same kind, 3D parts only with
+        ' 3D parts; the first selected index is skipped.
         If frmMain.listParts.SelectedIndices.Count >= 2 Then
             Dim t_indexObj As Integer
             With frmMain.listParts
                 For t_count As Integer = 1 To .SelectedIndices.Count - 1
                     t_indexObj = .SelectedIndices(t_count)
                     'オブジェクトタイプごとに処理のこと ※ライト
-                    If d.PartsType = ePartsTtpe.Light Then
-                        If data(t_indexObj).PartsType = ePartsTtpe.Light Then
+                    If d.PartsType = TYPE_3D Then
+                        If data(t_indexObj).PartsType = TYPE_3D Then
                             data(t_indexObj).Z += t_mx
                         End If
                     Else
-                        If data(t_indexObj).PartsType <> ePartsTtpe.Light Then
+                        If data(t_indexObj).PartsType <> TYPE_3D Then
                             data(t_indexObj).Z += t_mx
                         End If
                     End If
@@ -149,8 +149,8 @@ Module mMouseControl_Anime
         Dim t_AngleX As Single
         Dim t_AngleY As Single
         Dim t_AngleZ As Single
-        ' Lights turn on both axes, each by the drag in degrees taken from the start angle.
-        If d.PartsType = ePartsTtpe.Light Then
+        ' 3D parts turn on both axes, each by the drag in degrees taken from the start angle.
+        If d.PartsType = TYPE_3D Then
             t_AngleX = t_mx Mod 360
             t_AngleY = t_my Mod 360
             t_AngleZ = parts_angle_S.X - t_AngleX
@@ -191,7 +191,7 @@ Module mMouseControl_Anime
         Dim t_my As Single = moving_E.Y - moving_S.Y
         Dim t_angleX As Single = t_mx Mod 360
         Dim t_angleY As Single = t_my Mod 360
-        ' Unlike the light branch of mMC_Anime_Angle, the drag is added to the start angle.
+        ' Unlike the 3D branch of mMC_Anime_Angle, the drag is added to the start angle.
         Dim t_AngleZ As Single = light_angle_S.X + t_angleX
         Dim t_AngleZ_y As Single = light_angle_S.Y + t_angleY
         light_AngleX = getAngle(t_AngleZ)
