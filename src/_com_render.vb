@@ -172,12 +172,12 @@ Module _com_render
                     draw_parts_sub(d(dualLights), zBuf_model)
                     Continue For
                 End If
-                ' Every anime entry with parts_no equal to ii is drawn, so several matching
+                ' Every anime entry with parts_no equal to priority(ii) is drawn, so several matching
                 ' entries draw the part several times; an entry without particle data draws the
                 ' plain part.
                 For i As Integer = 0 To frmAnime_m.anime.Length - 1 Step 1
                     anHit_Parts_No = frmAnime_m.anime(i).parts_no
-                    If anHit_Parts_No = ii Then
+                    If anHit_Parts_No = priority(ii) Then
 
                         If frmAnime_m.anime(i).type_particle.p_data Is Nothing Then
                             dualLights = priority(ii)
