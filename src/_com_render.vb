@@ -25,10 +25,10 @@ Module _com_render
             Dim index As Integer = frmMain.listParts.SelectedIndex
             ' The timer is off while a frame is drawn so a tick cannot start another one; Finally
             ' switches it back on for every exit, including an exception or a failed Begin.
-            _com.setTimerEnable(False)
+            frmMain.tickDraw.Enabled = False
             'シーンの描画を開始
             If DD.Begin = False Then
-                setTimerEnable(True)
+                frmMain.tickDraw.Enabled = True
                 Exit Sub
             End If
 
@@ -59,7 +59,7 @@ Module _com_render
         Catch ex As Exception
 
         Finally
-            setTimerEnable(True)
+            frmMain.tickDraw.Enabled = True
         End Try
     End Sub
     ''' <summary>

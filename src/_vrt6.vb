@@ -151,6 +151,7 @@ Module _vrt6
 
                 For n As Integer = ParPoint To w.Length - 1
                     anime(animeP) = New stAnime("")
+                    fix_vrt7_anime(animeP)
                     w4 = Split(w(n), ",")
                     With anime(animeP)
                         .name = w4(0)                           'アニメ名

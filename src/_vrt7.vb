@@ -193,6 +193,7 @@ Module _vrt7
 
                     stp = 0
                     frmAnime_m.anime(load_anime_count) = New frmAnime_m.stAnime("")
+                    fix_vrt8_anime(load_anime_count)
 
                     w2 = Split(w(s), ",")
                     With frmAnime_m.anime(load_anime_count)

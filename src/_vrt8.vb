@@ -167,6 +167,7 @@ Module _vrt8
                     Dim aPos As Integer = 0
 
                     frmAnime_m.anime(anime_count) = New frmAnime_m.stAnime("")
+                    fix_vrt9_anime(anime_count)
                     t = Split(w(i), ",")
                     With frmAnime_m.anime(anime_count)
                         .name = _data.getArrayData(t, aPos)

@@ -714,7 +714,7 @@ end_sub:
     Private Sub mAnime_stop()
         ' XZ_Line is set to 0 during play and stepping, and only a stop takes it back from
         ' w_XZ_Line.
-        XZ_Line = CInt(w_XZ_Line)
+        XZ_Line = If(w_XZ_Line, 1, 0)
         btnPlay.BackgroundImage = My.Resources.ani_play
         anime_state = ANIME_STOP
         backClear_f = True

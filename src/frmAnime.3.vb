@@ -794,8 +794,8 @@ Partial Public Class frmAnime
 
     Private Sub frmAnime_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
         _data.XZ_Line = 0
-        ' Restores the XZ line setting: -1 when w_XZ_Line is set, 0 otherwise.
-        If w_XZ_Line = True Then _data.XZ_Line = -1
+        ' Restores the XZ line setting: 1 when w_XZ_Line is set, 0 otherwise.
+        If w_XZ_Line = True Then _data.XZ_Line = 1
 
         ' Resets every part sprite's shader to 0, so effects chosen here do not carry over after
         ' the form closes.

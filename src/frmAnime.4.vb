@@ -7,6 +7,8 @@ Partial Public Class frmAnime
     Private Sub frmAnime_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Every control is filled with the change handlers muted; init turns them on again.
         formEnable = False
+        anime_state = ANIME_STOP
+        frame = 1
 
         ' Stop and close put the XZ grid setting back from this.
         w_XZ_Line = (_data.XZ_Line <> 0)
@@ -40,16 +42,14 @@ Partial Public Class frmAnime
         ' A screen-wide effect reads the render target back into this surface.
         frmAnime_m.create_effect_surface()
 
-        anime_state = ANIME_STOP
-        frame = 1
         init()
     End Sub
 
     ''' <summary>
-    ''' Shows the step list from frmAnime_m.anime with nothing selected and draws frame 1.
+    ''' Shows the step list from frmAnime_m.anime with nothing selected and draws the current frame,
+    ''' which Load and 新規作成 (through mAnime_stop) have set to 1.
     ''' </summary>
     Public Sub init()
-        frame = 1
         ' createFrame does nothing without steps, so the working copies are built here to draw the
         ' parts as they are.
         frmAnime_m.init_anime()

@@ -2547,7 +2547,7 @@ Partial Class frmAnime
         '
         Me.cmbEffectType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbEffectType.FormattingEnabled = True
-        Me.cmbEffectType.Items.AddRange(New Object() {"----", "ウェーブ(横)", "ウェーブ(縦)", "モザイク", "モザイク2", "うずまき"})
+        Me.cmbEffectType.Items.AddRange(New Object() {"----", "ウェーブ(横)", "ウェーブ(縦)", "モザイク", "モザイク2", "うずまき", "歪み"})
         Me.cmbEffectType.Location = New System.Drawing.Point(89, 44)
         Me.cmbEffectType.Name = "cmbEffectType"
         Me.cmbEffectType.Size = New System.Drawing.Size(121, 20)

@@ -275,6 +275,7 @@ Partial Public Class frmMain
                     _vrt9.data_load_vrt9(A_data, 0)
                 Case Else
                     MsgBox("対応していないデータバージョンです")
+                    data = Nothing
                     Exit Sub
             End Select
         Catch ex As Exception

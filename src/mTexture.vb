@@ -7,6 +7,7 @@ Module mTexture
 
     'ファイルから (3D)
     Public Sub mTexture_Set(ByRef tex As Texture, ByVal file As String)
+        If file.EndsWith("\") Then Exit Sub 'テクスチャなしのマテリアル
         Using bmp As New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(file)))
             mTexture_Set(DD.dev, tex, bmp)
         End Using
