@@ -696,6 +696,7 @@ end_sub:
     Private Sub mAnime_reset_start_f()
         ' Clearing the flags on every step makes particles set themselves up again on the next
         ' start.
+        If anime Is Nothing Then Exit Sub
         For i As Integer = 0 To anime.Length - 1
             anime(i).type_particle.init_f = False
         Next i

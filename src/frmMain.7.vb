@@ -565,7 +565,7 @@ Partial Public Class frmMain
 
 
         Dim str As String = cmbVisible.SelectedItem
-        ' "表示" stores -1, the integer value of True, and "非表示" stores 0. Text that matches neither
+        ' "表示" stores 1 and "非表示" stores 0, their indices in the combo. Text that matches neither
         ' keeps the starting value of 1.
         Dim n As Integer = 1
 
@@ -574,7 +574,7 @@ Partial Public Class frmMain
             Case "非表示"
                 n = 0
             Case "表示"
-                n = -1
+                n = 1
         End Select
 
         _data.data(id).visible = n

@@ -40,7 +40,9 @@ Module mGif
             Next i
             gif.Frames.RemoveFrame(0)
             SixLabors.ImageSharp.MetadataExtensions.GetGifMetadata(gif.Metadata).RepeatCount = loop_cnt
-            SixLabors.ImageSharp.ImageExtensions.SaveAsGif(gif, path)
+            ' One palette per frame: the global palette built over all frames loses colours once a
+            ' channel's sum passes Integer.MaxValue (e.g. 40 white 512x512 frames come out black).
+            SixLabors.ImageSharp.ImageExtensions.SaveAsGif(gif, path, New SixLabors.ImageSharp.Formats.Gif.GifEncoder With {.ColorTableMode = SixLabors.ImageSharp.Formats.Gif.GifColorTableMode.Local})
         End Using
     End Sub
 

@@ -11,7 +11,7 @@ Public Class AnimeEditorTests
     ''' Presses the named button of the next modal dialog that has it: a file dialog first gets path
     ''' in its file name box.
     ''' </summary>
-    Private Sub answerNextDialog(ByVal button As String, Optional ByVal path As String = Nothing)
+    Private Function answerNextDialog(ByVal button As String, Optional ByVal path As String = Nothing) As Timer
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
@@ -27,7 +27,8 @@ Public Class AnimeEditorTests
                                Next
                            End Sub
         t.Start()
-    End Sub
+        Return t
+    End Function
 
     ''' <summary>A new document (新規作成, Yes) with two picture parts at 256,256.</summary>
     Private Function twoParts() As frmMain
@@ -58,6 +59,10 @@ Public Class AnimeEditorTests
                                t.Stop()
                                ran = True
                                Try
+                                   ' A message box already open (an error while opening) fails the test.
+                                   Dim boxes() As Form = Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x IsNot a).ToArray()
+                                   Array.ForEach(boxes, Sub(x) x.Close())
+                                   Assert.Empty(boxes)
                                    body(a)
                                Catch ex As Exception
                                    err = ExceptionDispatchInfo.Capture(ex)
@@ -71,10 +76,21 @@ Public Class AnimeEditorTests
         Assert.True(ran)
     End Sub
 
+    ''' <summary>Raises a control's event as the mouse or keyboard does.</summary>
+    Private Sub raise(ByVal c As Control, ByVal handler As String, ByVal e As EventArgs)
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        GetType(Control).GetMethod(handler, flags).Invoke(c, {e})
+    End Sub
+
+    Private Sub mouse(ByVal c As Control, ByVal handler As String, ByVal x As Integer, ByVal y As Integer, Optional ByVal button As MouseButtons = MouseButtons.Left)
+        raise(c, handler, New MouseEventArgs(button, 1, x, y, 0))
+    End Sub
+
     <Fact>
     Sub EditorOpensWithItsListsFilledEachTime()
         Ui.Run(Sub()
                    twoParts()
+                   _data.XZ_Line = 1
                    Dim first As frmAnime = Nothing
                    For n As Integer = 1 To 2
                        inEditor(Sub(a)
@@ -86,7 +102,16 @@ Public Class AnimeEditorTests
                                     Assert.Equal(7, a.cmbMove_Func_X.Items.Count)
                                     Assert.Equal(0, a.listAnime.Items.Count)
                                     Assert.NotNull(frmAnime_m.data_ani_draw)
+                                    raise(a.btnAdd, "OnMouseHover", EventArgs.Empty)
+                                    Assert.Equal("追加：新しいイベントを追加", a.lblHelp.Text)
+                                    ' The XZ grid is off while stepping; stop and closing put it back.
+                                    a.btnNext.PerformClick()
+                                    Assert.Equal(0, _data.XZ_Line)
+                                    a.btnStop.PerformClick()
+                                    Assert.Equal(1, _data.XZ_Line)
+                                    a.btnNext.PerformClick()
                                 End Sub)
+                       Assert.Equal(1, _data.XZ_Line)
                    Next
                End Sub)
     End Sub
@@ -122,7 +147,7 @@ Public Class AnimeEditorTests
                                 Assert.Equal({"新規イベント0", "新規イベント1"}, a.listAnime.Items.Cast(Of String)().ToArray())
                                 Assert.Equal(ACT_ROTATE, frmAnime_m.anime(1).act_type)
 
-                                ' Play shows the pause picture and pause the play picture.
+                                ' Play shows the pause picture, and pause the play picture.
                                 a.btnPlay.PerformClick()
                                 Assert.Equal(EvviLor.My.Resources.Resources.ani_pause.Size, a.btnPlay.BackgroundImage.Size)
                                 a.btnPlay.PerformClick()
@@ -180,12 +205,17 @@ Public Class AnimeEditorTests
                                 a.cmbType1_No.SelectedIndex = 1
                                 a.btnUp.PerformClick()
                                 Assert.Equal({"a", "a_2", "b"}, a.listAnime.Items.Cast(Of String)().ToArray())
+                                Assert.Equal(1, a.listAnime.SelectedIndex)
                                 Assert.Equal(2, frmAnime_m.anime(1).type1_target_id)
                                 a.listAnime.SelectedIndex = 0
                                 answerNextDialog("OK")
                                 a.btnDelete.PerformClick()
                                 Assert.Equal({"a_2", "b"}, a.listAnime.Items.Cast(Of String)().ToArray())
                                 Assert.Equal(1, frmAnime_m.anime(0).type1_target_id)
+                                a.listAnime.SelectedIndex = 0
+                                mouse(a.listAnime, "OnMouseDown", 1, 1, MouseButtons.Right)
+                                Assert.Equal(-1, a.listAnime.SelectedIndex)
+                                Assert.False(a.gpParam.Enabled)
                                 answerNextDialog("Save", path)
                                 a.名前を付けて保存ToolStripMenuItem.PerformClick()
                             End Sub)
@@ -227,6 +257,7 @@ Public Class AnimeEditorTests
                    inEditor(Sub(a)
                                 Dim ratio As Single = _data.screenW / _data.screenH
                                 a.numSkip.Value = 0
+                                a.numWait.Value = 0
                                 a.btnAdd.PerformClick()
                                 a.numType0_StartFrame.Value = 1
                                 a.tabType.SelectedIndex = 8
@@ -234,6 +265,13 @@ Public Class AnimeEditorTests
                                 a.cmbEffectType.SelectedIndex = EFFECT_TYPE_SPIRAL
                                 docked(Of frmSpiral)(a).numSpiral_speed.Value = 25
                                 assertPlayed(a, "5|1|100|100|100|25|0", {0, ratio, 0, 50})
+                                ' Playing draws the screen-wide effect without an error box.
+                                Dim errorBox As Timer = answerNextDialog("OK")
+                                a.btnPlay.PerformClick()
+                                waitFor(Function() frmAnime_m.frame >= 4)
+                                a.btnStop.PerformClick()
+                                Assert.True(errorBox.Enabled)
+                                errorBox.Stop()
                                 a.cmbEffectType.SelectedIndex = EFFECT_TYPE_MOSAIC
                                 With docked(Of frmMosaic)(a)
                                     .numMosaic_p1.Value = 12
@@ -250,10 +288,6 @@ Public Class AnimeEditorTests
                                 assertPlayed(a, "6|1|100|100|70|3|0", {0, ratio, 70, 6})
                             End Sub)
                End Sub)
-    End Sub
-    Private Sub mouse(ByVal c As Control, ByVal handler As String, ByVal x As Integer, ByVal y As Integer)
-        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        GetType(Control).GetMethod(handler, flags).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
     End Sub
 
     <Fact>
