@@ -77,4 +77,35 @@ Public Class SlipTests
                    Assert.False(f.tickDraw.Enabled)
                End Sub)
     End Sub
+    <Fact>
+    Sub ParticleDrawLoopLooksAtThePartItDraws()
+        Ui.Run(Sub()
+                   Ui.Main()
+                   Dim d(1) As _data.stData
+                   For i As Integer = 0 To 1
+                       d(i) = New _data.stData("p" & i)
+                       d(i).PartsType = 1
+                       d(i).DivNo = 3
+                       d(i).spr = New cSprite(mDX_Define.DD.dev, New Bitmap(8, 8))
+                   Next
+                   d(1).particle_f = True
+                   Dim step1 As New frmAnime_m.stAnime("s")
+                   step1.parts_no = 1
+                   frmAnime_m.anime = {step1}
+                   frmAnime_m.anime_state = 1
+                   Try
+                       ' A particle step with no live particle: the particle part is not drawn plain.
+                       ReDim frmAnime_m.anime(0).type_particle.p_data(0)
+                       _com_render.draw_parts(d, {1, 0})
+                       Assert.Equal(0, d(1).spr.tex.DivNo)
+                       ' A particle step without particle data draws the part it names.
+                       frmAnime_m.anime(0).type_particle.p_data = Nothing
+                       _com_render.draw_parts(d, {1, 0})
+                       Assert.Equal(3, d(1).spr.tex.DivNo)
+                   Finally
+                       frmAnime_m.anime_state = 0
+                       frmAnime_m.anime = Nothing
+                   End Try
+               End Sub)
+    End Sub
 End Class
