@@ -677,13 +677,15 @@ end_sub:
     End Sub
 
     Private Sub mAnime_start()
-        ' Playback waits in play_standby. Only frame 1 is drawn here.
+        ' Playback starts at frame 1: the counter, label and bar are put on the frame drawn here.
         XZ_Line = 0
 
         anime_state = ANIME_PLAYING
         btnPlay.BackgroundImage = My.Resources.ani_pause
 
-        frmAnime_m.createFrame(1)
+        frame = 1
+        frmAnime_m.createFrame(frame)
+        setFrame(frame)
 
     End Sub
     Private Sub mAnime_restart()

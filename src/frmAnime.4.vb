@@ -159,9 +159,10 @@ Partial Public Class frmAnime
                 anime(i).type1_target_id -= 1
             End If
         Next i
-        If anime.Length = 0 Then frmAnime_m.dispose_anime()
 
+        ' setListAnime redraws the parts with the remaining steps before an empty list is let go.
         setListAnime(-1)
+        If anime.Length = 0 Then frmAnime_m.dispose_anime()
     End Sub
 
     Private Sub btnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUp.Click

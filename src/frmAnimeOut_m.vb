@@ -940,10 +940,10 @@ Module frmAnimeOut_m
                             ' folder and given a leading "\".
                             If .PartsType = TYPE_3D Then
                                 ' 2009.6.9 Update
-                                ret = ret & "\" & _com.getRelativePath(_data.model_path, Application.StartupPath) & "\" & .FileName
+                                ret = ret & "\" & _com.getRelativePath(_data.model_path, Application.StartupPath) & .FileName
                             Else
                                 ' 2009.6.9 Update
-                                ret = ret & "\" & _com.getRelativePath(_data.sozai_path, Application.StartupPath) & "\" & .FileName
+                                ret = ret & "\" & _com.getRelativePath(_data.sozai_path, Application.StartupPath) & .FileName
                             End If
 
                         Case ePARAM.PARTS_SOURCE
@@ -1207,10 +1207,10 @@ Module frmAnimeOut_m
                         Case ePARAM.DATA_FILENAME
                             If .PartsType = TYPE_3D Then
                                 ' 2009.6.9 Update
-                                ret = ret & "\" & _com.getRelativePath(_data.model_path, Application.StartupPath) & "\" & .FileName
+                                ret = ret & "\" & _com.getRelativePath(_data.model_path, Application.StartupPath) & .FileName
                             Else
                                 ' 2009.6.9 Update
-                                ret = ret & "\" & _com.getRelativePath(_data.sozai_path, Application.StartupPath) & "\" & .FileName
+                                ret = ret & "\" & _com.getRelativePath(_data.sozai_path, Application.StartupPath) & .FileName
                             End If
 
                         Case ePARAM.DATA_SOURCE

@@ -3,37 +3,10 @@ Imports System.Runtime.ExceptionServices
 
 ''' <summary>Jobs 12–16: the animation editor (frmAnime), opened from the main window's アニメ.</summary>
 Public Class AnimeEditorTests
-    Private Function controlsOf(ByVal c As Control) As IEnumerable(Of Control)
-        Return {c}.Concat(c.Controls.Cast(Of Control)().SelectMany(AddressOf controlsOf))
-    End Function
-
-    ''' <summary>
-    ''' Presses the named button of the next modal dialog that has it: a file dialog first gets path
-    ''' in its file name box.
-    ''' </summary>
-    Private Function answerNextDialog(ByVal button As String, Optional ByVal path As String = Nothing) As Timer
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   Dim b As Button = controlsOf(f).OfType(Of Button)().FirstOrDefault(Function(x) x.Text = button)
-                                   If f.Modal AndAlso b IsNot Nothing Then
-                                       t.Stop()
-                                       If path IsNot Nothing Then
-                                           controlsOf(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                                       End If
-                                       b.PerformClick()
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
     ''' <summary>A new document (新規作成, Yes) with two picture parts at 256,256.</summary>
     Private Function twoParts() As frmMain
         Dim f As frmMain = Ui.Main()
-        answerNextDialog("Yes")
+        Ui.AnswerNextDialog("Yes")
         f.新規作成ToolStripMenuItem.PerformClick()
         f.chkZoomEnable.Checked = False
         Dim png As String = IO.Path.Combine(IO.Path.GetTempPath(), "evvilor-anime-" & Guid.NewGuid().ToString("N") & ".png")
@@ -79,7 +52,7 @@ Public Class AnimeEditorTests
     ''' <summary>Raises a control's event as the mouse or keyboard does.</summary>
     Private Sub raise(ByVal c As Control, ByVal handler As String, ByVal e As EventArgs)
         Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        GetType(Control).GetMethod(handler, flags).Invoke(c, {e})
+        c.GetType().GetMethod(handler, flags).Invoke(c, {e})
     End Sub
 
     Private Sub mouse(ByVal c As Control, ByVal handler As String, ByVal x As Integer, ByVal y As Integer, Optional ByVal button As MouseButtons = MouseButtons.Left)
@@ -116,13 +89,9 @@ Public Class AnimeEditorTests
                End Sub)
     End Sub
 
-    ''' <summary>Pumps messages, as the open editor does, until done holds (at most 10 s).</summary>
+    ''' <summary>Runs the message loop, as the open editor does, until done holds (at most 60 s).</summary>
     Private Sub waitFor(ByVal done As Func(Of Boolean))
-        Dim t0 As Date = Now
-        While Not done() AndAlso Now < t0.AddSeconds(10)
-            Application.DoEvents()
-            Threading.Thread.Sleep(5)
-        End While
+        Ui.Pump(60000, done)
     End Sub
 
     <Fact>
@@ -157,6 +126,16 @@ Public Class AnimeEditorTests
                                 waitFor(Function() frmAnime_m.anime_state = ANIME_END)
                                 Assert.Equal(10, frmAnime_m.frame)
                                 Assert.Equal(300.0F, frmAnime_m.data_ani_draw(0).X)
+
+                                ' Play from stop starts at frame 1, also after the bar was moved.
+                                a.btnStop.PerformClick()
+                                Dim x1 As Single = frmAnime_m.data_ani_draw(0).X
+                                a.barFrame.Value = 4
+                                raise(a.barFrame, "OnScroll", EventArgs.Empty)
+                                a.btnPlay.PerformClick()
+                                Assert.Equal({1, 1}, {frmAnime_m.frame, a.barFrame.Value})
+                                Assert.Equal("1", a.lblFrame_now.Text)
+                                Assert.Equal(x1, frmAnime_m.data_ani_draw(0).X)
 
                                 ' With the loop end action, 次 shows the last frame and then wraps.
                                 a.btnStop.PerformClick()
@@ -208,7 +187,7 @@ Public Class AnimeEditorTests
                                 Assert.Equal(1, a.listAnime.SelectedIndex)
                                 Assert.Equal(2, frmAnime_m.anime(1).type1_target_id)
                                 a.listAnime.SelectedIndex = 0
-                                answerNextDialog("OK")
+                                Ui.AnswerNextDialog("OK")
                                 a.btnDelete.PerformClick()
                                 Assert.Equal({"a_2", "b"}, a.listAnime.Items.Cast(Of String)().ToArray())
                                 Assert.Equal(1, frmAnime_m.anime(0).type1_target_id)
@@ -216,13 +195,13 @@ Public Class AnimeEditorTests
                                 mouse(a.listAnime, "OnMouseDown", 1, 1, MouseButtons.Right)
                                 Assert.Equal(-1, a.listAnime.SelectedIndex)
                                 Assert.False(a.gpParam.Enabled)
-                                answerNextDialog("Save", path)
+                                Ui.AnswerNextDialog("Save", path)
                                 a.名前を付けて保存ToolStripMenuItem.PerformClick()
                             End Sub)
-                   answerNextDialog("Yes")
+                   Ui.AnswerNextDialog("Yes")
                    f.新規作成ToolStripMenuItem.PerformClick()
                    Assert.Null(frmAnime_m.anime)
-                   answerNextDialog("Open", path)
+                   Ui.AnswerNextDialog("Open", path)
                    f.読込ToolStripMenuItem.PerformClick()
                    inEditor(Sub(a)
                                 Assert.Equal({"a_2", "b"}, a.listAnime.Items.Cast(Of String)().ToArray())
@@ -230,13 +209,29 @@ Public Class AnimeEditorTests
                                 Assert.Equal(300D, a.numMove_X.Value)
                                 Assert.True(a.chkStartType.Checked)
                                 Assert.Equal(1, a.cmbType1_No.SelectedIndex)
+
+                                ' Deleting the last step (a particle) after stepping leaves an empty editor that goes on drawing.
+                                a.listAnime.SelectedIndex = 1
+                                a.tabType.SelectedIndex = 7
+                                a.btnNext.PerformClick()
+                                For n As Integer = 1 To 2
+                                    a.listAnime.SelectedIndex = 0
+                                    Ui.AnswerNextDialog("OK")
+                                    a.btnDelete.PerformClick()
+                                Next
+                                Assert.Null(frmAnime_m.anime)
+                                Dim errorBox As Timer = Ui.AnswerNextDialog("OK")
+                                frmAnime_m.Render_Anime()
+                                a.btnNext.PerformClick()
+                                frmAnime_m.Render_Anime()
+                                Assert.True(errorBox.Enabled)
+                                errorBox.Stop()
                             End Sub)
                End Sub)
     End Sub
 
     ''' <summary>The one settings form docked in the エフェクト tab, once shown.</summary>
     Private Function docked(Of T As Form)(ByVal a As frmAnime) As T
-        Application.DoEvents()
         Return Assert.IsType(Of T)(a.pnlEffect.Controls.Cast(Of Control)().Single())
     End Function
 
@@ -266,7 +261,7 @@ Public Class AnimeEditorTests
                                 docked(Of frmSpiral)(a).numSpiral_speed.Value = 25
                                 assertPlayed(a, "5|1|100|100|100|25|0", {0, ratio, 0, 50})
                                 ' Playing draws the screen-wide effect without an error box.
-                                Dim errorBox As Timer = answerNextDialog("OK")
+                                Dim errorBox As Timer = Ui.AnswerNextDialog("OK")
                                 a.btnPlay.PerformClick()
                                 waitFor(Function() frmAnime_m.frame >= 4)
                                 a.btnStop.PerformClick()

@@ -2,32 +2,6 @@ Imports EvviLor
 
 ''' <summary>Jobs 2 and 3: the ファイル menu (new, load, save) and the parts list buttons.</summary>
 Public Class FileAndPartsTests
-    Private Function controlsOf(ByVal c As Control) As IEnumerable(Of Control)
-        Return {c}.Concat(c.Controls.Cast(Of Control)().SelectMany(AddressOf controlsOf))
-    End Function
-
-    ''' <summary>
-    ''' Answers the next modal dialog that has the named button: a file dialog first gets path in
-    ''' its file name box.
-    ''' </summary>
-    Private Sub answerNextDialog(ByVal path As String, ByVal button As String)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   Dim b As Button = controlsOf(f).OfType(Of Button)().FirstOrDefault(Function(x) x.Text = button)
-                                   If f.Modal AndAlso b IsNot Nothing Then
-                                       t.Stop()
-                                       If path IsNot Nothing Then
-                                           controlsOf(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                                       End If
-                                       b.PerformClick()
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-    End Sub
-
     Private Function tempFile(ByVal name As String) As String
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "evvilor-fp-" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(dir)
@@ -37,7 +11,7 @@ Public Class FileAndPartsTests
     ''' <summary>Starts from the program's own 新規作成, answered Yes.</summary>
     Private Function newDocument() As frmMain
         Dim f As frmMain = Ui.Main()
-        answerNextDialog(Nothing, "Yes")
+        Ui.AnswerNextDialog("Yes")
         f.新規作成ToolStripMenuItem.PerformClick()
         Return f
     End Function
@@ -103,7 +77,7 @@ Public Class FileAndPartsTests
                    f.btnAdd.PerformClick()
                    _data.data(1).Name = "second"
                    Dim path As String = tempFile("job2.vrt")
-                   answerNextDialog(path, "Save")
+                   Ui.AnswerNextDialog("Save", path)
                    f.上書き保存ToolStripMenuItem.PerformClick()
                    Assert.StartsWith("vrt9" & vbCrLf, _com.data_read(path))
 
@@ -111,7 +85,7 @@ Public Class FileAndPartsTests
                    Assert.Null(_data.data)
                    Assert.Equal(0, f.listParts.Items.Count)
 
-                   answerNextDialog(path, "Open")
+                   Ui.AnswerNextDialog("Open", path)
                    f.読込ToolStripMenuItem.PerformClick()
                    Assert.Equal({"新規パーツ0", "second"}, names(f))
                    Assert.Equal(path, _com.now_filename)
@@ -120,7 +94,7 @@ Public Class FileAndPartsTests
                    f.上書き保存ToolStripMenuItem.PerformClick()
                    Assert.Equal("42", _com.data_read(path).Split({vbCrLf}, StringSplitOptions.None)(2).Split(","c)(3))
                    Dim other As String = tempFile("other.vrt")
-                   answerNextDialog(other, "Save")
+                   Ui.AnswerNextDialog("Save", other)
                    f.名前を付けて保存ToolStripMenuItem.PerformClick()
                    Assert.Equal(_com.data_read(path), _com.data_read(other))
                    Assert.Equal(other, _com.now_filename)
@@ -145,10 +119,10 @@ Public Class FileAndPartsTests
                    Assert.Equal({"新規パーツ0", "新規パーツ1", "新規パーツ2", "新規パーツ0_3", "新規パーツ2_4", "新規パーツ0_5", "新規パーツ2_6"}, names(f))
                    Assert.Equal({5, 6}, f.listParts.SelectedIndices.Cast(Of Integer)().ToArray())
 
-                   answerNextDialog(Nothing, "Yes")
+                   Ui.AnswerNextDialog("Yes")
                    f.btnDelete.PerformClick()
                    selectParts(f, 1, 3)
-                   answerNextDialog(Nothing, "Yes")
+                   Ui.AnswerNextDialog("Yes")
                    f.削除ToolStripMenuItem.PerformClick()
                    Assert.Equal({"新規パーツ0", "新規パーツ2", "新規パーツ2_4"}, names(f))
                    Assert.Equal({0, 1, 2}, _data.data.Select(Function(d) d.Priority).ToArray())
@@ -200,11 +174,11 @@ Public Class FileAndPartsTests
                    f.btnDown.PerformClick()
                    Assert.Equal({1, 0, 2}, frmAnime_m.anime.Select(Function(a) a.parts_no).ToArray())
                    selectParts(f, 0)
-                   answerNextDialog(Nothing, "Yes")
+                   Ui.AnswerNextDialog("Yes")
                    f.btnDelete.PerformClick()
                    Assert.Equal({0, -1, 1}, frmAnime_m.anime.Select(Function(a) a.parts_no).ToArray())
                    selectParts(f, 0, 1)
-                   answerNextDialog(Nothing, "Yes")
+                   Ui.AnswerNextDialog("Yes")
                    f.削除ToolStripMenuItem.PerformClick()
                    Assert.Null(_data.data)
                    Assert.Null(frmAnime_m.anime)
@@ -249,7 +223,7 @@ Public Class FileAndPartsTests
                    _data.data_save(saved)
 
                    newDocument()
-                   answerNextDialog(saved, "Open")
+                   Ui.AnswerNextDialog("Open", saved)
                    f.読込ToolStripMenuItem.PerformClick()
                    Assert.Equal({TYPE_PICTURE, TYPE_TEXT, TYPE_3D}, _data.data.Select(Function(d) d.PartsType).ToArray())
                    Assert.Equal(steps.Count, frmAnime_m.anime.Length)
@@ -279,7 +253,7 @@ Public Class FileAndPartsTests
                    End If
                    Dim path As String = tempFile(version & ".vrt")
                    _com.data_write(path, String.Join(vbCrLf, lines))
-                   answerNextDialog(path, "Open")
+                   Ui.AnswerNextDialog("Open", path)
                    f.読込ToolStripMenuItem.PerformClick()
                    Assert.Equal({"a", "b"}, names(f))
                    Assert.Equal({1, 0}, _data.data.Select(Function(d) d.Priority).ToArray())
@@ -305,8 +279,8 @@ Public Class FileAndPartsTests
                        f.btnAdd.PerformClick()
                        Dim path As String = tempFile("bad.vrt")
                        _com.data_write(path, text)
-                       answerNextDialog(path, "Open")
-                       answerNextDialog(Nothing, "OK")
+                       Ui.AnswerNextDialog("Open", path)
+                       Ui.AnswerNextDialog("OK")
                        f.読込ToolStripMenuItem.PerformClick()
                        Assert.Null(_data.data)
                        Assert.Null(frmAnime_m.anime)

@@ -15,11 +15,10 @@ Public Class OutputAndSettingsTests
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
-                                   If f.Modal AndAlso match(f) Then
-                                       t.Stop()
-                                       act(f)
-                                       Exit For
-                                   End If
+                                   If f.Modal AndAlso match(f) AndAlso Ui.Answer(f, Sub()
+                                                                                        t.Stop()
+                                                                                        act(f)
+                                                                                    End Sub) Then Exit For
                                Next
                            End Sub
         t.Start()
@@ -332,7 +331,7 @@ Public Class OutputAndSettingsTests
                    f.パーツデータ出力ToolStripMenuItem.PerformClick()
                    Dim lines() As String = IO.File.ReadAllText(p, System.Text.Encoding.Default).Split({vbCrLf}, StringSplitOptions.None)
                    Assert.Equal({"[HEADER]", "最大フレーム数,パーツの数", "10,1", "[PARTS]", "パーツNo,フォルダ＋ソース"}, lines.Take(5))
-                   Assert.Equal("0,\" & _com.getRelativePath(_data.sozai_path, Application.StartupPath) & "\", lines(5))
+                   Assert.Equal("0,\" & _com.getRelativePath(_data.sozai_path, Application.StartupPath), lines(5))
                    Assert.Equal({"[DATA]", "パーツNo,位置X,位置Y,角度X,横サイズ（ドット）,縦サイズ（ドット）"}, lines.Skip(6).Take(2))
                    Assert.Equal(Enumerable.Range(0, 10).Select(Function(i) "0," & (i * 10) & ",0,0,0,0"), lines.Skip(8))
                End Sub)
@@ -530,7 +529,6 @@ Public Class OutputAndSettingsTests
                    f.D関連設定ToolStripMenuItem.PerformClick()
                    Dim c As frm3d_Config = EvviLor.My.MyProject.Forms.frm3d_Config
                    Try
-                       Application.DoEvents()
                        c.numCameraAngleY.Value = 90
                        c.chkXZ.Checked = (xz = 0)
                        c.btnOK.PerformClick()
@@ -606,7 +604,6 @@ Public Class OutputAndSettingsTests
                    Dim p As frmPreview = EvviLor.My.MyProject.Forms.frmPreview
                    Dim w0 As Integer = _com.sub_zoomW
                    Try
-                       Application.DoEvents()
                        Assert.True(p.Visible)
                        Assert.True(p.formEnable)
                        p.numZoomW.Value = 150

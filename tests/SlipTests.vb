@@ -6,12 +6,11 @@ Public Class SlipTests
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
-                                   If f.Modal Then
-                                       t.Stop()
-                                       f.DialogResult = DialogResult.Cancel
-                                       f.Close()
-                                       Exit For
-                                   End If
+                                   If f.Modal AndAlso Ui.Answer(f, Sub()
+                                                                       t.Stop()
+                                                                       f.DialogResult = DialogResult.Cancel
+                                                                       f.Close()
+                                                                   End Sub) Then Exit For
                                Next
                            End Sub
         t.Start()

@@ -39,6 +39,89 @@ Module Ui
         If err IsNot Nothing Then err.Throw()
     End Sub
 
+    ''' <summary>
+    ''' Runs the message loop until done holds or ms have passed, in the loop of a hidden dialog
+    ''' that a timer closes. Application.DoEvents is not used: under Mono it returns only once no
+    ''' message waits, which may never happen while a timer whose tick outlasts its interval (the
+    ''' editor's, on a busy machine) leaves a new message each time; a dialog's loop checks after
+    ''' every message whether it is closed.
+    ''' </summary>
+    Sub Pump(ByVal ms As Integer, Optional ByVal done As Func(Of Boolean) = Nothing)
+        Dim deadline As Date = Now.AddMilliseconds(ms)
+        Dim err As Runtime.ExceptionServices.ExceptionDispatchInfo = Nothing
+        Using f As New Pumping, t As New Windows.Forms.Timer With {.Interval = 5}
+            AddHandler t.Tick, Sub()
+                                   Try
+                                       If Now >= deadline OrElse (done IsNot Nothing AndAlso done()) Then f.Close()
+                                   Catch ex As Exception
+                                       err = Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex)
+                                       f.Close()
+                                   End Try
+                               End Sub
+            AddHandler f.Shown, Sub() t.Start()
+            f.ShowDialog()
+        End Using
+        If err IsNot Nothing Then err.Throw()
+    End Sub
+
+    Private Function controlsOf(ByVal c As Control) As IEnumerable(Of Control)
+        Return {c}.Concat(c.Controls.Cast(Of Control)().SelectMany(AddressOf controlsOf))
+    End Function
+
+    ''' <summary>
+    ''' Runs answer on the open dialog f, unless f is Mono's file dialog making a thumbnail just
+    ''' then: its thread holds a lock while it waits for the UI thread, and closing the dialog takes
+    ''' the same lock, so an answer given at that moment never returns (seen on a busy machine).
+    ''' Returns False when the answer has to wait for a later tick.
+    ''' </summary>
+    Function Answer(ByVal f As Form, ByVal act As Action) As Boolean
+        Const flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim view As Control = controlsOf(f).FirstOrDefault(Function(c) c.GetType().Name = "MWFFileView")
+        Dim maker As Object = If(view Is Nothing, Nothing, view.GetType().GetField("thumbCreator", flags).GetValue(view))
+        Dim busy As Object = If(maker Is Nothing, New Object, maker.GetType().GetField("lockobject", flags).GetValue(maker))
+        If Not Monitor.TryEnter(busy) Then Return False
+        Try
+            act()
+        Finally
+            Monitor.Exit(busy)
+        End Try
+        Return True
+    End Function
+
+    ''' <summary>The hidden dialog of Pump, which the tests' dialog answerers pass by.</summary>
+    Class Pumping
+        Inherits Form
+
+        Sub New()
+            ShowInTaskbar = False
+            FormBorderStyle = FormBorderStyle.None
+            StartPosition = FormStartPosition.Manual
+            Bounds = New Rectangle(-10, -10, 1, 1)
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' Presses the named button of the next modal dialog that has it: a file dialog first gets path
+    ''' in its file name box.
+    ''' </summary>
+    Function AnswerNextDialog(ByVal button As String, Optional ByVal path As String = Nothing) As Windows.Forms.Timer
+        Dim t As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   Dim b As Button = controlsOf(f).OfType(Of Button)().FirstOrDefault(Function(x) x.Text = button)
+                                   If f.Modal AndAlso b IsNot Nothing AndAlso Answer(f, Sub()
+                                                                                            t.Stop()
+                                                                                            If path IsNot Nothing Then
+                                                                                                controlsOf(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                                                                                            End If
+                                                                                            b.PerformClick()
+                                                                                        End Sub) Then Exit For
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
     ''' <summary>The main window, shown (and so loaded) the first time it is asked for.</summary>
     Function Main() As EvviLor.frmMain
         Dim f As EvviLor.frmMain = EvviLor.My.MyProject.Forms.frmMain
