@@ -77,8 +77,8 @@ Module Ui
     Function Answer(ByVal f As Form, ByVal act As Action) As Boolean
         Const flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Dim view As Control = controlsOf(f).FirstOrDefault(Function(c) c.GetType().Name = "MWFFileView")
-        Dim maker As Object = If(view Is Nothing, Nothing, view.GetType().GetField("thumbCreator", flags).GetValue(view))
-        Dim busy As Object = If(maker Is Nothing, New Object, maker.GetType().GetField("lockobject", flags).GetValue(maker))
+        Dim maker As Object = view?.GetType().GetField("thumbCreator", flags)?.GetValue(view)
+        Dim busy As Object = If(maker?.GetType().GetField("lockobject", flags)?.GetValue(maker), New Object)
         If Not Monitor.TryEnter(busy) Then Return False
         Try
             act()
