@@ -69,22 +69,27 @@ Module Ui
     End Function
 
     ''' <summary>
-    ''' Runs answer on the open dialog f, unless f is Mono's file dialog making a thumbnail just
-    ''' then: its thread holds a lock while it waits for the UI thread, and closing the dialog takes
-    ''' the same lock, so an answer given at that moment never returns (seen on a busy machine).
-    ''' Returns False when the answer has to wait for a later tick.
+    ''' Runs answer on the open dialog f, but not at once if f is Mono's file dialog. That dialog
+    ''' makes thumbnails of the image files it lists on a thread that, per file, takes a lock and
+    ''' waits for the UI thread to draw it; closing the dialog takes the same lock, so an answer
+    ''' given while the thread waits never returns, and a drawing asked for after the dialog is
+    ''' gone ends the whole run (both seen on a busy machine). So the thread is first told to stop,
+    ''' as closing does, and the answer comes on a later tick, once the lock is free. Returns False
+    ''' when the answer has to wait.
     ''' </summary>
     Function Answer(ByVal f As Form, ByVal act As Action) As Boolean
         Const flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Dim view As Control = controlsOf(f).FirstOrDefault(Function(c) c.GetType().Name = "MWFFileView")
         Dim maker As Object = view?.GetType().GetField("thumbCreator", flags)?.GetValue(view)
+        Dim stopped As Reflection.FieldInfo = maker?.GetType().GetField("stopped", flags)
+        If stopped IsNot Nothing AndAlso Not CBool(stopped.GetValue(maker)) Then
+            stopped.SetValue(maker, True)
+            Return False
+        End If
         Dim busy As Object = If(maker?.GetType().GetField("lockobject", flags)?.GetValue(maker), New Object)
         If Not Monitor.TryEnter(busy) Then Return False
-        Try
-            act()
-        Finally
-            Monitor.Exit(busy)
-        End Try
+        Monitor.Exit(busy)
+        act()
         Return True
     End Function
 
