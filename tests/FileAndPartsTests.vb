@@ -2,12 +2,6 @@ Imports EvviLor
 
 ''' <summary>Jobs 2 and 3: the ファイル menu (new, load, save) and the parts list buttons.</summary>
 Public Class FileAndPartsTests
-    Private Function tempFile(ByVal name As String) As String
-        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "evvilor-fp-" & Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(dir)
-        Return IO.Path.Combine(dir, name)
-    End Function
-
     ''' <summary>Starts from the program's own 新規作成, answered Yes.</summary>
     Private Function newDocument() As frmMain
         Dim f As frmMain = Ui.Main()
@@ -76,7 +70,7 @@ Public Class FileAndPartsTests
                    f.btnAdd.PerformClick()
                    f.btnAdd.PerformClick()
                    _data.data(1).Name = "second"
-                   Dim path As String = tempFile("job2.vrt")
+                   Dim path As String = Ui.TempFile("job2.vrt")
                    Ui.AnswerNextDialog("Save", path)
                    f.上書き保存ToolStripMenuItem.PerformClick()
                    Assert.StartsWith("vrt9" & vbCrLf, _com.data_read(path))
@@ -93,7 +87,7 @@ Public Class FileAndPartsTests
                    _data.data(0).X = 42
                    f.上書き保存ToolStripMenuItem.PerformClick()
                    Assert.Equal("42", _com.data_read(path).Split({vbCrLf}, StringSplitOptions.None)(2).Split(","c)(3))
-                   Dim other As String = tempFile("other.vrt")
+                   Dim other As String = Ui.TempFile("other.vrt")
                    Ui.AnswerNextDialog("Save", other)
                    f.名前を付けて保存ToolStripMenuItem.PerformClick()
                    Assert.Equal(_com.data_read(path), _com.data_read(other))
@@ -193,7 +187,7 @@ Public Class FileAndPartsTests
     Sub SavedPartsAndStepsOfEveryKindLoadBackTheSame()
         Ui.Run(Sub()
                    Dim f As frmMain = newDocument()
-                   Dim png As String = tempFile("p.png")
+                   Dim png As String = Ui.TempFile("p.png")
                    Using b As New Bitmap(8, 6) : b.Save(png, Imaging.ImageFormat.Png) : End Using
                    _data.data = {part(TYPE_PICTURE, png, 2), part(TYPE_TEXT, "文字", 0), part(TYPE_3D, TEMP_STR_Box, 1)}
                    Dim steps As New List(Of frmAnime_m.stAnime)
@@ -219,7 +213,7 @@ Public Class FileAndPartsTests
                    _data.screenW = 640 : _data.screenH = 480 : _data.backC = Color.Navy : _data.lineC = Color.Lime : _data.lightC = Color.Gray
                    _data.light_AngleX = 1.5F : _data.light_AngleY = 2.5F : _data.camera_AngleX = 3.5F : _data.camera_AngleY = 4.5F : _data.camera_AngleZ = 5.5F : _data.camera_R = 6.5F
                    f.chkZoomEnable.Checked = True : f.numZoomW.Value = 321 : f.numZoomH.Value = 123
-                   Dim saved As String = tempFile("all.vrt")
+                   Dim saved As String = Ui.TempFile("all.vrt")
                    _data.data_save(saved)
 
                    newDocument()
@@ -227,7 +221,7 @@ Public Class FileAndPartsTests
                    f.読込ToolStripMenuItem.PerformClick()
                    Assert.Equal({TYPE_PICTURE, TYPE_TEXT, TYPE_3D}, _data.data.Select(Function(d) d.PartsType).ToArray())
                    Assert.Equal(steps.Count, frmAnime_m.anime.Length)
-                   Dim again As String = tempFile("again.vrt")
+                   Dim again As String = Ui.TempFile("again.vrt")
                    _data.data_save(again)
                    Assert.Equal(_com.data_read(saved), _com.data_read(again))
                End Sub)
@@ -251,7 +245,7 @@ Public Class FileAndPartsTests
                        lines.Add("[ANIME]") : lines.Add("20,0,1")
                        lines.AddRange(stepLines.Split("/"c))
                    End If
-                   Dim path As String = tempFile(version & ".vrt")
+                   Dim path As String = Ui.TempFile(version & ".vrt")
                    _com.data_write(path, String.Join(vbCrLf, lines))
                    Ui.AnswerNextDialog("Open", path)
                    f.読込ToolStripMenuItem.PerformClick()
@@ -277,7 +271,7 @@ Public Class FileAndPartsTests
                    ' An unknown version, an empty file, and a step section cut short.
                    For Each text As String In {"vrt0" & vbCrLf & "512,512" & vbCrLf & "1,a", "", "vrt9" & vbCrLf & "512,512" & vbCrLf & "1,a" & vbCrLf & "[ANIME]" & vbCrLf & "10" & vbCrLf & "s"}
                        f.btnAdd.PerformClick()
-                       Dim path As String = tempFile("bad.vrt")
+                       Dim path As String = Ui.TempFile("bad.vrt")
                        _com.data_write(path, text)
                        Ui.AnswerNextDialog("Open", path)
                        Ui.AnswerNextDialog("OK")

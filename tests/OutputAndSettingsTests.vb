@@ -6,10 +6,6 @@ Imports Gif = SixLabors.ImageSharp.Image(Of SixLabors.ImageSharp.PixelFormats.Rg
 Public Class OutputAndSettingsTests
     Private Shared ReadOnly back As Color = Color.FromArgb(255, 10, 200, 30)
 
-    Private Function controlsOf(ByVal c As Control) As IEnumerable(Of Control)
-        Return {c}.Concat(c.Controls.Cast(Of Control)().SelectMany(AddressOf controlsOf))
-    End Function
-
     ''' <summary>Runs act on the next modal form that match accepts, from a timer on the UI thread.</summary>
     Private Sub onModal(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
         Dim t As New Timer With {.Interval = 100}
@@ -24,27 +20,10 @@ Public Class OutputAndSettingsTests
         t.Start()
     End Sub
 
-    ''' <summary>Presses the named button of the next modal dialog; a file dialog first gets path.</summary>
-    Private Sub answer(ByVal path As String, ByVal button As String)
-        onModal(Function(f) controlsOf(f).OfType(Of Button)().Any(Function(b) b.Text = button),
-                Sub(f)
-                    If path IsNot Nothing Then
-                        controlsOf(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                    End If
-                    controlsOf(f).OfType(Of Button)().First(Function(b) b.Text = button).PerformClick()
-                End Sub)
-    End Sub
-
-    Private Function tempFile(ByVal name As String) As String
-        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "evvilor-out-" & Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(dir)
-        Return IO.Path.Combine(dir, name)
-    End Function
-
     ''' <summary>新規作成 (answered Yes), one part from 追加, the test background and 10 frames.</summary>
     Private Function newDocumentWithPart() As frmMain
         Dim f As frmMain = Ui.Main()
-        answer(Nothing, "Yes")
+        Ui.AnswerNextDialog("Yes")
         f.新規作成ToolStripMenuItem.PerformClick()
         f.btnAdd.PerformClick()
         If f.chkZoomEnable.Checked Then f.chkZoomEnable.Checked = False
@@ -87,8 +66,8 @@ Public Class OutputAndSettingsTests
     Sub ImageExportWritesTheCanvasInTheChosenFormatFilledWithTheBackground()
         Ui.Run(Sub()
                    Dim f As frmMain = newDocumentWithPart()
-                   Dim p As String = tempFile("still.bmp")
-                   answer(p, "Save")
+                   Dim p As String = Ui.TempFile("still.bmp")
+                   Ui.AnswerNextDialog("Save", p)
                    f.元の大きさで出力ToolStripMenuItem.PerformClick()
                    Using bmp As New Bitmap(p)
                        Assert.Equal(Imaging.ImageFormat.Bmp, bmp.RawFormat)
@@ -105,8 +84,8 @@ Public Class OutputAndSettingsTests
                    f.btn_ZoomEQ.PerformClick()
                    f.btn_ZoomMul2.PerformClick()
                    Try
-                       Dim p As String = tempFile("still.dat")
-                       answer(p, "Save")
+                       Dim p As String = Ui.TempFile("still.dat")
+                       Ui.AnswerNextDialog("Save", p)
                        f.現在の大きさで出力ToolStripMenuItem.PerformClick()
                        Using bmp As New Bitmap(p)
                            Assert.Equal(Imaging.ImageFormat.Png, bmp.RawFormat)
@@ -124,12 +103,12 @@ Public Class OutputAndSettingsTests
     Sub ImageExportWritesNothingWithoutPartsOrWhenCancelled()
         Ui.Run(Sub()
                    Dim f As frmMain = newDocumentWithPart()
-                   Dim p As String = tempFile("none.png")
-                   answer(Nothing, "Cancel")
+                   Dim p As String = Ui.TempFile("none.png")
+                   Ui.AnswerNextDialog("Cancel")
                    f.元の大きさで出力ToolStripMenuItem.PerformClick()
                    _com.dispose_data()
                    Dim told As Boolean = False
-                   onModal(Function(m) controlsOf(m).OfType(Of Button)().Any(Function(b) b.Text = "OK"),
+                   onModal(Function(m) Ui.ControlsOf(m).OfType(Of Button)().Any(Function(b) b.Text = "OK"),
                            Sub(m)
                                told = True
                                m.Close()
@@ -148,7 +127,7 @@ Public Class OutputAndSettingsTests
         Ui.Run(Sub()
                    Dim f As frmMain = newDocumentWithPart()
                    moveStep()
-                   Dim p As String = tempFile("sheet.png")
+                   Dim p As String = Ui.TempFile("sheet.png")
                    Dim shownPatterns As String = Nothing
                    onModal(Function(m) TypeOf m Is frmAnimeOutSprite,
                            Sub(m)
@@ -156,7 +135,7 @@ Public Class OutputAndSettingsTests
                                shownPatterns = s.lblTotalPattern.Text
                                s.numDivW.Value = 5
                                s.numDivH.Value = 2
-                               answer(p, "Save")
+                               Ui.AnswerNextDialog("Save", p)
                                s.btnOutput.PerformClick()
                                s.Close()
                            End Sub)
@@ -176,14 +155,14 @@ Public Class OutputAndSettingsTests
         Ui.Run(Sub()
                    Dim f As frmMain = newDocumentWithPart()
                    moveStep()
-                   Dim sheet As String = tempFile("grid.bmp")
+                   Dim sheet As String = Ui.TempFile("grid.bmp")
                    Dim husoku As Boolean = True
                    ' 4 x 4 cells for 10 frames: rows 0 and 1 full, row 2 has two cells, row 3 none.
                    onModal(Function(m) TypeOf m Is frmAnimeOutSprite,
                            Sub(m)
                                Dim s As frmAnimeOutSprite = DirectCast(m, frmAnimeOutSprite)
                                husoku = s.lblHusoku.Visible
-                               answer(sheet, "Save")
+                               Ui.AnswerNextDialog("Save", sheet)
                                s.btnOutput.PerformClick()
                                s.Close()
                            End Sub)
@@ -196,14 +175,14 @@ Public Class OutputAndSettingsTests
                        Assert.Equal(0, backPixels(bmp, New Rectangle(0, h * 3 + 1, w * 4, 1)))
                    End Using
                    ' 3 x 3 cells for 10 frames: the shortage is shown and the sheet is still written.
-                   Dim small As String = tempFile("small.png")
+                   Dim small As String = Ui.TempFile("small.png")
                    onModal(Function(m) TypeOf m Is frmAnimeOutSprite,
                            Sub(m)
                                Dim s As frmAnimeOutSprite = DirectCast(m, frmAnimeOutSprite)
                                s.numDivW.Value = 3
                                s.numDivH.Value = 3
                                husoku = s.lblHusoku.Visible
-                               answer(small, "Save")
+                               Ui.AnswerNextDialog("Save", small)
                                s.btnOutput.PerformClick()
                                s.Close()
                            End Sub)
@@ -222,7 +201,7 @@ Public Class OutputAndSettingsTests
                     Dim g As frmAnimeOutGif = DirectCast(m, frmAnimeOutGif)
                     g.numGifWait.Value = wait
                     g.numGifLoop.Value = loopCount
-                    answer(p, "Save")
+                    Ui.AnswerNextDialog("Save", p)
                     g.btnOutput.PerformClick()
                     g.Close()
                 End Sub)
@@ -234,7 +213,7 @@ Public Class OutputAndSettingsTests
         Ui.Run(Sub()
                    Dim f As frmMain = newDocumentWithPart()
                    moveStep()
-                   Dim p As String = tempFile("anime.gif")
+                   Dim p As String = Ui.TempFile("anime.gif")
                    exportGif(f, p, 5, 0)
                    Using gif As Gif = SixLabors.ImageSharp.Image.Load(Of Rgba32)(p)
                        Assert.Equal(f.picMain.Size, New Size(gif.Width, gif.Height))
@@ -252,7 +231,7 @@ Public Class OutputAndSettingsTests
                    Dim f As frmMain = newDocumentWithPart()
                    moveStep()
                    _data.frame_skip = 2
-                   Dim p As String = tempFile("skip.gif")
+                   Dim p As String = Ui.TempFile("skip.gif")
                    exportGif(f, p, 3, 4)
                    _data.frame_skip = 0
                    Using gif As Gif = SixLabors.ImageSharp.Image.Load(Of Rgba32)(p)
@@ -271,7 +250,7 @@ Public Class OutputAndSettingsTests
                    ' Over 2^31 / 200 pixels of the background's green in all: a palette summed over
                    ' every frame overflows.
                    _data.frame_max = CInt(Math.Ceiling(Integer.MaxValue / 200.0 / (f.picMain.Width * f.picMain.Height))) + 1
-                   Dim p As String = tempFile("long.gif")
+                   Dim p As String = Ui.TempFile("long.gif")
                    exportGif(f, p, 2, 0)
                    Using gif As Gif = SixLabors.ImageSharp.Image.Load(Of Rgba32)(p)
                        Assert.Equal(_data.frame_max, gif.Frames.Count)
@@ -320,11 +299,11 @@ Public Class OutputAndSettingsTests
                    Dim f As frmMain = newDocumentWithPart()
                    moveStep()
                    twoDimensionalOutput()
-                   Dim p As String = tempFile("parts.csv")
+                   Dim p As String = Ui.TempFile("parts.csv")
                    onModal(Function(m) TypeOf m Is frmAnimeOut,
                            Sub(m)
                                Dim o As frmAnimeOut = DirectCast(m, frmAnimeOut)
-                               answer(p, "Save")
+                               Ui.AnswerNextDialog("Save", p)
                                o.btnOutput.PerformClick()
                                o.btnClose.PerformClick()
                            End Sub)
@@ -346,7 +325,7 @@ Public Class OutputAndSettingsTests
                    onModal(Function(m) TypeOf m Is frmAnimeOut,
                            Sub(m)
                                Dim o As frmAnimeOut = DirectCast(m, frmAnimeOut)
-                               For Each c As Control In controlsOf(o).Skip(1)
+                               For Each c As Control In Ui.ControlsOf(o).Skip(1)
                                    If Not c.Visible OrElse Not c.Parent.ClientRectangle.Contains(c.Bounds) Then hidden.Add(c.Name)
                                Next
                                choices = o.cmbEncode.Items.Count & "," & o.cmbOrigin.Items.Count
@@ -371,7 +350,7 @@ Public Class OutputAndSettingsTests
                    frmAnimeOut_m.animeOut_Data_Ids.Clear()
                    frmAnimeOut_m.animeOut_Data_Ids.Add(frmAnimeOut_m.ePARAM.DATA_POS_X)
                    _data.frame_skip = 2
-                   Dim p As String = tempFile("skip.csv")
+                   Dim p As String = Ui.TempFile("skip.csv")
                    frmAnimeOut_m.animeOut_save(p)
                    _data.frame_skip = 0
                    Assert.Equal("[DATA]" & vbCrLf & "[1]" & vbCrLf & "0" & vbCrLf & "[4]" & vbCrLf & "30" & vbCrLf &
@@ -392,7 +371,7 @@ Public Class OutputAndSettingsTests
                    frmAnimeOut_m.animeOut_Origin = 1
                    frmAnimeOut_m.animeOut_DecimalPlace = 2
                    frmAnimeOut_m.animeOut_Encode = 1
-                   Dim p As String = tempFile("still.csv")
+                   Dim p As String = Ui.TempFile("still.csv")
                    frmAnimeOut_m.animeOut_save(p)
                    Dim bytes() As Byte = IO.File.ReadAllBytes(p)
                    Assert.Equal({CByte(&HFF), CByte(&HFE)}, bytes.Take(2))
@@ -413,7 +392,7 @@ Public Class OutputAndSettingsTests
                    frmAnimeOut_m.animeOut_DecimalPlace = 3
                    frmAnimeOut_m.animeOut_Origin = 1
                    frmAnimeOut_m.animeOut_Parts_Ids.Clear()
-                   Dim p As String = tempFile("set.vid")
+                   Dim p As String = Ui.TempFile("set.vid")
                    EvviLor.My.MyProject.Forms.frmAnimeOut.save_ids(p)
                    frmAnimeOut_m.setPosOut_Default_3D_header()
                    frmAnimeOut_m.animeOut_Frame = False
@@ -429,7 +408,7 @@ Public Class OutputAndSettingsTests
 
                    _com.data_write(p, "True,True")
                    Dim told As Boolean = False
-                   onModal(Function(m) controlsOf(m).OfType(Of Button)().Any(Function(b) b.Text = "OK"),
+                   onModal(Function(m) Ui.ControlsOf(m).OfType(Of Button)().Any(Function(b) b.Text = "OK"),
                            Sub(m)
                                told = True
                                m.Close()
@@ -623,10 +602,10 @@ Public Class OutputAndSettingsTests
                    Dim f As frmMain = Ui.Main()
                    _com.save_f = True
                    Dim asked As Boolean = False
-                   onModal(Function(m) controlsOf(m).OfType(Of Button)().Any(Function(b) b.Text = "Cancel"),
+                   onModal(Function(m) Ui.ControlsOf(m).OfType(Of Button)().Any(Function(b) b.Text = "Cancel"),
                            Sub(m)
                                asked = True
-                               controlsOf(m).OfType(Of Button)().First(Function(b) b.Text = "Cancel").PerformClick()
+                               Ui.ControlsOf(m).OfType(Of Button)().First(Function(b) b.Text = "Cancel").PerformClick()
                            End Sub)
                    f.終了ToolStripMenuItem.PerformClick()
                    Assert.True(asked)

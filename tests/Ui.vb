@@ -64,8 +64,16 @@ Module Ui
         If err IsNot Nothing Then err.Throw()
     End Sub
 
-    Private Function controlsOf(ByVal c As Control) As IEnumerable(Of Control)
-        Return {c}.Concat(c.Controls.Cast(Of Control)().SelectMany(AddressOf controlsOf))
+    ''' <summary>c and every control inside it, at any depth.</summary>
+    Function ControlsOf(ByVal c As Control) As IEnumerable(Of Control)
+        Return {c}.Concat(c.Controls.Cast(Of Control)().SelectMany(AddressOf ControlsOf))
+    End Function
+
+    ''' <summary>A path named name in a new empty folder under the temp folder.</summary>
+    Function TempFile(ByVal name As String) As String
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "evvilor-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Return IO.Path.Combine(dir, name)
     End Function
 
     ''' <summary>
@@ -79,7 +87,7 @@ Module Ui
     ''' </summary>
     Function Answer(ByVal f As Form, ByVal act As Action) As Boolean
         Const flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Dim view As Control = controlsOf(f).FirstOrDefault(Function(c) c.GetType().Name = "MWFFileView")
+        Dim view As Control = ControlsOf(f).FirstOrDefault(Function(c) c.GetType().Name = "MWFFileView")
         Dim maker As Object = view?.GetType().GetField("thumbCreator", flags)?.GetValue(view)
         Dim stopped As Reflection.FieldInfo = maker?.GetType().GetField("stopped", flags)
         If stopped IsNot Nothing AndAlso Not CBool(stopped.GetValue(maker)) Then
@@ -113,11 +121,11 @@ Module Ui
         Dim t As New Windows.Forms.Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
-                                   Dim b As Button = controlsOf(f).OfType(Of Button)().FirstOrDefault(Function(x) x.Text = button)
+                                   Dim b As Button = ControlsOf(f).OfType(Of Button)().FirstOrDefault(Function(x) x.Text = button)
                                    If f.Modal AndAlso b IsNot Nothing AndAlso Answer(f, Sub()
                                                                                             t.Stop()
                                                                                             If path IsNot Nothing Then
-                                                                                                controlsOf(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                                                                                                ControlsOf(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
                                                                                             End If
                                                                                             b.PerformClick()
                                                                                         End Sub) Then Exit For
