@@ -337,7 +337,6 @@ Public Class DX_3D
             Case Direct3D.ResultCode.DeviceNotReset
                 '再起動が必要 外部ともいえる
                 System.Threading.Thread.Sleep(10)
-                Return True
             Case Direct3D.ResultCode.DeviceLost
                 'デバイスが外部要因で失われた。使えない
                 System.Threading.Thread.Sleep(10) 'スレッドを少し休ませる
@@ -352,6 +351,7 @@ Public Class DX_3D
         Try
             'デバイスのリセット
             dev.Reset(pp)
+            DeviceSet()
             ' The camera takes the new back buffer size so the projection matches the reset
             ' surface.
             Cam.Set_Camera_Cap(pp.BackBufferWidth, pp.BackBufferHeight)
@@ -387,13 +387,14 @@ Public Class DX_3D
 
         v = dev.Viewport
         r = New Rectangle(0, 0, v.Width, v.Height)
+        mdc.Dispose()
     End Sub
 
     Public Sub NewSurface(ByRef dest As Direct3D.Surface, ByRef Width As Integer, ByRef Height As Integer, ByRef pool As Pool)
         dest = dev.CreateOffscreenPlainSurface(Width, Height, dev.PresentationParameters.BackBufferFormat, pool)
     End Sub
     Public Sub Surface_Save(ByRef FileName As String, ByRef Format As Direct3D.ImageFileFormat, ByRef Surface As Direct3D.Surface)
-        SurfaceLoader.Save(FileName, Direct3D.ImageFileFormat.Png, Surface)
+        SurfaceLoader.Save(FileName, Format, Surface)
     End Sub
 
     Private Sub Dispose_Surface(ByRef s() As Direct3D.Surface)
