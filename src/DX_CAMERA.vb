@@ -14,7 +14,8 @@ Public Class DX_CAMERA
     End Enum
     ''' <summary>
     ''' The speeds come in opposing pairs: Xp/Xm, Yp/Ym and ZoomIN/ZoomOUT. Input code grows one
-    ''' speed of a pair only after the other has drained to zero or below.
+    ''' speed of a pair only after the other has drained to zero or below, or for ZoomIN to one
+    ''' Speed_ZoomADD step or below.
     ''' </summary>
     Structure stCAMERA_Normal
         Dim Position As Microsoft.DirectX.Vector3
@@ -367,7 +368,7 @@ Public Class DX_CAMERA
                 End If
 
             Else
-                If .Speed_ZoomIN <= 0 Then
+                If .Speed_ZoomIN <= .Speed_ZoomADD Then
                     If .Speed_ZoomOUT < .Speed_ZoomMAX Then
                         .Speed_ZoomOUT += .Speed_ZoomADD
                     End If
@@ -458,8 +459,8 @@ Public Class DX_CAMERA
         With DD
             Dim PosX As Single = (Pos_2D.X - (.dev.Viewport.Width * 0.5F)) * Pos_2D.Z / (.Cam.Camera_ToPos.ScreenValue.X)
             Dim PosY As Single = ((.dev.Viewport.Height * 0.5F) - Pos_2D.Y) * Pos_2D.Z / (.Cam.Camera_ToPos.ScreenValue.Y)
-            Dim Matrix As Microsoft.DirectX.Matrix = DD.dev.GetTransform(Microsoft.DirectX.Direct3D.TransformType.View)
-            getPosition_3D = Microsoft.DirectX.Vector3.TransformCoordinate(New Microsoft.DirectX.Vector3(PosX, PosY, 0), Matrix)
+            Dim Matrix As Microsoft.DirectX.Matrix = Microsoft.DirectX.Matrix.Invert(DD.dev.GetTransform(Microsoft.DirectX.Direct3D.TransformType.View))
+            getPosition_3D = Microsoft.DirectX.Vector3.TransformCoordinate(New Microsoft.DirectX.Vector3(PosX, PosY, Pos_2D.Z), Matrix)
         End With
     End Function
     ''' <summary>
@@ -481,7 +482,7 @@ Public Class DX_CAMERA
     ''' </summary>
     Sub Ang_Add_Y_Speed()
         If DD.Cam.Camera_ToPos.Angle.Y < ANG_MAX_Y Then
-            DD.Cam.Camera_ToPos.Angle.Y += DD.Cam.Camera_Normal.Speed_AngleXp
+            DD.Cam.Camera_ToPos.Angle.Y += DD.Cam.Camera_Normal.Speed_AngleYp
         End If
     End Sub
 
@@ -490,7 +491,7 @@ Public Class DX_CAMERA
     ''' </summary>
     Sub Ang_Sub_Y_Speed()
         If DD.Cam.Camera_ToPos.Angle.Y > ANG_MIN_Y Then
-            DD.Cam.Camera_ToPos.Angle.Y -= DD.Cam.Camera_Normal.Speed_AngleXp
+            DD.Cam.Camera_ToPos.Angle.Y -= DD.Cam.Camera_Normal.Speed_AngleYm
         End If
     End Sub
 

@@ -136,6 +136,11 @@ Namespace Microsoft.DirectX
             If Numerics.Matrix4x4.Invert(ToNumerics(), r) Then Assign(r)
         End Sub
 
+        Public Shared Function Invert(source As Matrix) As Matrix
+            source.Invert()
+            Return source
+        End Function
+
         Public Sub Multiply(m As Matrix)
             Assign(ToNumerics() * m.ToNumerics())
         End Sub
