@@ -65,14 +65,19 @@ Public Class DX_Input
             InputDevice.InstanceName = instan.InstanceName
             InputDevice.ProductName = instan.ProductName
 
+            If Not joydev Is Nothing Then
+                joydev.Dispose()
+            End If
             joydev = New Microsoft.DirectX.DirectInput.Device(instan.InstanceGuid)
-            joydev.Properties.SetRange(Microsoft.DirectX.DirectInput.ParameterHow.ById, i, _
+            joydev.SetDataFormat(Microsoft.DirectX.DirectInput.DeviceDataFormat.Joystick)
+            joydev.Properties.SetRange(Microsoft.DirectX.DirectInput.ParameterHow.ByDevice, 0, _
             New Microsoft.DirectX.DirectInput.InputRange(-Con_Def, Con_Def))
-            joydev.Properties.SetDeadZone(Microsoft.DirectX.DirectInput.ParameterHow.ById, i, DeadZone)
+            joydev.Properties.SetDeadZone(Microsoft.DirectX.DirectInput.ParameterHow.ByDevice, 0, DeadZone)
             i += 1
         Next
         ' Acquiring must come before Set_Joy_Count, because reading device state needs an acquired
         ' device.
+        dev.SetDataFormat(Microsoft.DirectX.DirectInput.DeviceDataFormat.Keyboard)
         DinBegin()
         DinBeginJ()
         Set_Joy_Count()

@@ -11,7 +11,14 @@ Namespace Microsoft.DirectX.DirectInput
     End Enum
 
     Public Enum ParameterHow
+        ByDevice = 0
         ById = 2
+    End Enum
+
+    Public Enum DeviceDataFormat
+        Keyboard
+        Mouse
+        Joystick
     End Enum
 
     ' DirectInput keyboard scan codes.
@@ -78,6 +85,9 @@ Namespace Microsoft.DirectX.DirectInput
         Public ReadOnly Properties As New DeviceProperties()
 
         Public Sub New(deviceGuid As Guid)
+        End Sub
+
+        Public Sub SetDataFormat(format As DeviceDataFormat)
         End Sub
 
         Public Sub Acquire()
