@@ -39,8 +39,9 @@ Public Class DX_LINE
             Next
             line.Draw(vPart, c)
         Catch ex As Exception
-            ' Any failure stops in the debugger, and this draw is skipped.
-            System.Diagnostics.Debugger.Break()
+            ' Any failure is traced, stops in an attached debugger, and this draw is skipped.
+            System.Diagnostics.Trace.WriteLine(ex.ToString())
+            If System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
         End Try
     End Sub
 
