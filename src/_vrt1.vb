@@ -51,7 +51,7 @@ Module _vrt1
                 .Filter = CInt(list(19))
                 .DrawType = CInt(list(20))
 
-                fix_vtr2_sub(i)
+                fix_vtr2_sub(start)
 
                 start = start + 1
             End With
