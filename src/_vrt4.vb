@@ -98,7 +98,7 @@ Module _vrt4
                 ' fix_vtr5_sub blanks texture_file, which this format does not store, and then
                 ' runs the version-6 part fix. fix_vtr4_sub is not used here because Mask and
                 ' the specular values come from the line.
-                fix_vtr5_sub(i)
+                fix_vtr5_sub(start)
                 start = start + 1
             End With
         Next
