@@ -112,7 +112,7 @@ Module _vrt5
                 .specularSharpness = CSng(list(33))
                 .texture_file = list(34)
 
-                fix_vrt6_sub(i)
+                fix_vrt6_sub(start)
                 start = start + 1
             End With
         Next
@@ -281,10 +281,11 @@ Module _vrt5
                 ReDim Preserve data(data.Length - 2)
             End If
         Else
-            ' After the increment, ANIME is the marker index plus 2, so ANIME - 5 is the
-            ' marker index minus 3. That is the last part's index when start is 0. With the
+            ' After the part loop, start is one past the last part loaded. With start 0 and the
             ' marker at w(10), parts are w(2) to w(9) and data is trimmed to 0..7.
-            ReDim Preserve data(ANIME - 5)
+            If ANIME > 0 Then
+                ReDim Preserve data(start - 1)
+            End If
         End If
 
     End Sub
