@@ -124,7 +124,7 @@ Module _vrt6
                 .texture_file = w3(34)
 
             End With
-            fix_vrt7_sub(n)
+            fix_vrt7_sub(start)
             start += 1
         Next
         fix_vrt7()
@@ -289,9 +289,9 @@ Module _vrt6
                 ReDim Preserve data(data.Length - 2)
             End If
         Else
-            ' ParPoint is now marker index + 2, so this leaves one slot per part line. For
-            ' example, a marker at w(7) gives 5 parts and data(0..4).
-            ReDim Preserve data(ParPoint - 5)
+            ' start is now one past the last part loaded, so this leaves one slot per part line.
+            ' For example, a marker at w(7) loaded from 0 gives 5 parts and data(0..4).
+            ReDim Preserve data(start - 1)
         End If
 
     End Sub
