@@ -374,7 +374,9 @@ Module _vrt7
                 ReDim Preserve data(data.Length - 2)
             End If
         Else
-            ReDim Preserve data(anime_start - 5)
+            If anime_start > 0 Then
+                ReDim Preserve data(start - 1)
+            End If
 
         End If
 
