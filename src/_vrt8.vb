@@ -433,10 +433,10 @@ Module _vrt8
                 ReDim Preserve _data.data(_data.data.Length - 2)
             End If
         Else
-            ' With animation present, the array is cut to indices 0 to anime_start - 5. For
-            ' example, 3 part lines put the marker at w(5), so anime_start is 6, then 7 after the
-            ' header, and the upper bound is 2.
-            ReDim Preserve _data.data(anime_start - 5)
+            ' With animation present, the array is cut to indices 0 to start - 1, as start is now one
+            ' past the last part loaded. For example, 3 part lines loaded from id_start give the
+            ' upper bound id_start + 2.
+            ReDim Preserve _data.data(start - 1)
         End If
     End Sub
 
