@@ -407,10 +407,10 @@ Module _vrt9
                 ReDim Preserve data(data.Length - 2)
             End If
         Else
-            ' tmp_start is now the marker index plus 2, so the bound is the number of part lines
-            ' minus 1. For example, with the marker at w(6), parts are in w(2)..w(5), tmp_start is
-            ' 8, and data keeps indexes 0 to 3.
-            ReDim Preserve data(tmp_start - 5)
+            ' start is now one past the last loaded part, so the bound is start minus 1. For
+            ' example, with the marker at w(6) and loading from 0, parts are in w(2)..w(5), start
+            ' is 4, and data keeps indexes 0 to 3.
+            ReDim Preserve data(start - 1)
         End If
     End Sub
 End Module
