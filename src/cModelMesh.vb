@@ -23,6 +23,7 @@ Public Class cModelMesh
     Public Light As Boolean         '照明の有無
     Public Visible As Boolean       '表示・非表示
     Public Wire As Boolean          'ワイヤー表示であるか
+    Private imageFile As String     'イメージファイルのパス
 
 
     '本体をセット済でクラス作成
@@ -64,6 +65,7 @@ Public Class cModelMesh
             ' path.
             ReDim texture(0)
             mTexture_Set(texture(0), filename)
+            imageFile = filename
 
             '座標等セット
             Trans.Scale = Vec111
@@ -244,11 +246,16 @@ Public Class cModelMesh
             ReDim Z.texture(texture.Length - 1)
 
             ' Each texture is loaded again by path through mTexture_Set, using the names in
-            ' exMatels.
-            For i As Integer = 0 To CType(Z.texture.Length - 1, Integer)
-                Dim s As String = model_path & "\" & exMatels(i).TextureFilename
-                mTexture_Set(Z.texture(i), s)
-            Next
+            ' exMatels, or the image path when there is no material array.
+            If exMatels Is Nothing Then
+                Z.imageFile = imageFile
+                mTexture_Set(Z.texture(0), imageFile)
+            Else
+                For i As Integer = 0 To CType(Z.texture.Length - 1, Integer)
+                    Dim s As String = model_path & "\" & exMatels(i).TextureFilename
+                    mTexture_Set(Z.texture(i), s)
+                Next
+            End If
         End If
 
         Z.Light = Light
