@@ -58,6 +58,7 @@ Public Class cPlateTexture
     Public Sub New(ByRef dev As Device, ByVal filename As String, ByVal texDiv As Size)
         Dim bmp As New Bitmap(filename)
         Me.tex = New cTexture(dev, bmp)
+        bmp.Dispose()
         ' Divisions always start at 1x1 here; the texDiv argument does not change them.
         Me.change_Div(1, 1)
         Me.ReferenceAlpha = DEF_REFERENCE_ALPHA
@@ -182,6 +183,7 @@ Public Class cPlateTexture
         Dim cnt, x, y As Integer
 
         'Vbuf作成
+        If Not Me.Vbuf Is Nothing Then Me.dispose_vbuf()
         ReDim Vbuf(Me.tex.DivW - 1, Me.tex.DivH - 1)
 
         cnt = 0
