@@ -74,7 +74,14 @@ Public Class cShader
         str = getHankaku(str)
 
         Dim a As EffectCompiler = EffectCompiler.FromString(str, Nothing, ShaderFlags.None)
-        Me.ps = New PixelShader(dev, a.CompileShader(func, version, ShaderFlags.None))
+        Dim s As GraphicsStream = Nothing
+        Try
+            s = a.CompileShader(func, version, ShaderFlags.None)
+            Me.ps = New PixelShader(dev, s)
+        Finally
+            If Not s Is Nothing Then s.Dispose()
+            a.Dispose()
+        End Try
     End Sub
 
     ''' <summary>

@@ -264,6 +264,8 @@ Namespace Microsoft.DirectX.Direct3D
     End Class
 
     Public Class EffectCompiler
+        Implements IDisposable
+
         Private ReadOnly source As String
 
         Private Sub New(source As String)
@@ -281,6 +283,9 @@ Namespace Microsoft.DirectX.Direct3D
             End If
             Return New GraphicsStream(System.Text.Encoding.ASCII.GetBytes(target & " " & functionName))
         End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Public NotInheritable Class ShaderLoader
