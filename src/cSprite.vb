@@ -68,7 +68,7 @@ Public Class cSprite
             tex = New cTexture(dev, bmp)
         Catch ex As Exception
             If Not spr Is Nothing Then spr.Dispose()
-            If Not tex.Tex Is Nothing Then tex.Tex.Dispose()
+            If Not tex Is Nothing AndAlso Not tex.Tex Is Nothing Then tex.Tex.Dispose()
             Throw ex
         End Try
 
@@ -96,7 +96,7 @@ Public Class cSprite
             tex = New cTexture(dev, filename)
         Catch ex As Exception
             If Not spr Is Nothing Then spr.Dispose()
-            If Not tex.Tex Is Nothing Then tex.Tex.Dispose()
+            If Not tex Is Nothing AndAlso Not tex.Tex Is Nothing Then tex.Tex.Dispose()
             Throw ex
         End Try
     End Sub
@@ -107,7 +107,7 @@ Public Class cSprite
             tex = New cTexture(dev, w, h)
         Catch ex As Exception
             If Not spr Is Nothing Then spr.Dispose()
-            If Not tex.Tex Is Nothing Then tex.Tex.Dispose()
+            If Not tex Is Nothing AndAlso Not tex.Tex Is Nothing Then tex.Tex.Dispose()
             Throw ex
         End Try
     End Sub
@@ -120,7 +120,7 @@ Public Class cSprite
             spr.Dispose()
             spr = Nothing
         End If
-        If Not tex.Tex Is Nothing Then
+        If Not tex Is Nothing AndAlso Not tex.Tex Is Nothing Then
             tex.Tex.Dispose()
             tex.Tex = Nothing
         End If
@@ -377,12 +377,15 @@ Public Class cTexture
 
     Public Sub New(ByRef dev As Device, ByVal filename As String)
         Try
-            Dim bmp As New Bitmap(filename)
-            mTexture_Set(dev, Tex, bmp)
-            TexSize = New Size(bmp.Width, bmp.Height)
+            Using bmp As New Bitmap(filename)
+                mTexture_Set(dev, Tex, bmp)
+                TexSize = New Size(bmp.Width, bmp.Height)
+            End Using
             Call setDiv(1, 1)
         Catch ex As Exception
             If Not Tex Is Nothing Then Tex.Dispose()
+            Tex = Nothing
+            Call setDiv(1, 1)
         End Try
     End Sub
 
