@@ -740,6 +740,7 @@ numBoxZ.GotFocus
 
                 Dim s_path As String = ofd.FileName
 
+                mTexture_Dispose(_data.data(s).model.texture)
                 ' ReDim without Preserve replaces the texture array with a single empty slot,
                 ' which is then filled from the chosen file.
                 ReDim _data.data(s).model.texture(0)
