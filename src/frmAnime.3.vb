@@ -512,12 +512,12 @@ Partial Public Class frmAnime
         End Select
 
 
+        Dim outSuf As Surface = Nothing
         Try
 
 
             Dim dest As Rectangle
             Dim src As Rectangle
-            Dim outSuf As Surface = Nothing
 
             _com.setTimerEnable(False)
             dest = New Rectangle(0, 0, _data.screenW, _data.screenH)
@@ -535,6 +535,8 @@ Partial Public Class frmAnime
         Catch ex As Exception
             MsgBox("画像出力に失敗しました")
             _com.setTimerEnable(True)
+        Finally
+            If outSuf IsNot Nothing Then outSuf.Dispose()
         End Try
 
     End Sub
@@ -799,6 +801,7 @@ Partial Public Class frmAnime
 
         ' Resets every part sprite's shader to 0, so effects chosen here do not carry over after
         ' the form closes.
+        If _data.data Is Nothing Then Exit Sub
         For i As Integer = 0 To _data.data.Length - 1
 
             If _data.data(i).spr IsNot Nothing Then
