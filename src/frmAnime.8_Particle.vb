@@ -197,7 +197,7 @@ Module frmAnime_8_Particle
         If s < p.FadeIn Then
             cnt = CSng(1 / p.FadeIn) * s
             If cnt > 1 Then cnt = 1
-        ElseIf e < p.FadeOut Then
+        ElseIf p.Time <> -1 AndAlso e < p.FadeOut Then
             cnt = CSng(1 / p.FadeOut) * e
             If cnt < 0 Then cnt = 0
         Else
@@ -224,6 +224,8 @@ Module frmAnime_8_Particle
                                 .p_data(i).p_enable = False
                             End If
                         End If
+                    ElseIf .p_data(i).p_frame < Integer.MaxValue Then
+                        .p_data(i).p_frame += 1
                     End If
                 End If
             Next
