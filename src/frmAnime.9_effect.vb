@@ -70,7 +70,7 @@ Module frmAnime_9_effect
                     .w_param.W += .p_mosaic.p4 / 50
                 Case EFFECT_TYPE_SPIRAL
                     .w_param.W += .p_spiral.p4
-                    .w_param.Y = .p_spiral.p2
+                    .w_param.X = .p_spiral.p2
                     If .target = 0 Then
                         ' Y is the width-to-height ratio, for example 256 x 128 gives 2.
                         .w_param.Y = frmAnime_m.data_ani_draw(ani.parts_no).spr.tex.TexSize.Width / frmAnime_m.data_ani_draw(ani.parts_no).spr.tex.TexSize.Height
@@ -79,7 +79,7 @@ Module frmAnime_9_effect
                     End If
                 Case EFFECT_TYPE_DISTORT
                     .w_param.W += .p_distort.p4
-                    .w_param.Y = .p_distort.p2
+                    .w_param.X = .p_distort.p2
                     If .target = 0 Then
                         .w_param.Y = frmAnime_m.data_ani_draw(ani.parts_no).spr.tex.TexSize.Width / frmAnime_m.data_ani_draw(ani.parts_no).spr.tex.TexSize.Height
                     Else

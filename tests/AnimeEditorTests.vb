@@ -259,7 +259,7 @@ Public Class AnimeEditorTests
                                 a.cmbEffect_Target.SelectedIndex = 1
                                 a.cmbEffectType.SelectedIndex = EFFECT_TYPE_SPIRAL
                                 docked(Of frmSpiral)(a).numSpiral_speed.Value = 25
-                                assertPlayed(a, "5|1|100|100|100|25|0", {0, ratio, 0, 50})
+                                assertPlayed(a, "5|1|100|100|100|25|0", {100, ratio, 0, 50})
                                 ' Playing draws the screen-wide effect without an error box.
                                 Dim errorBox As Timer = Ui.AnswerNextDialog("OK")
                                 a.btnPlay.PerformClick()
@@ -280,7 +280,7 @@ Public Class AnimeEditorTests
                                     Assert.Equal(70.0F, frmAnime_m.anime(0).type_effect.p_distort.p3)
                                     .numDistort_speed.Value = 3
                                 End With
-                                assertPlayed(a, "6|1|100|100|70|3|0", {0, ratio, 70, 6})
+                                assertPlayed(a, "6|1|100|100|70|3|0", {100, ratio, 70, 6})
                             End Sub)
                End Sub)
     End Sub
