@@ -595,9 +595,6 @@ Public Class frmAnimeOut
         If txt = "" Then
             Exit Sub
         End If
-        frmAnimeOut_m.animeOut_Header_Ids.Clear()
-        frmAnimeOut_m.animeOut_Parts_Ids.Clear()
-        frmAnimeOut_m.animeOut_Data_Ids.Clear()
         Try
             ' Fewer than four lines makes t(1) to t(3) throw, and the Catch handles it.
             Dim t() As String = Split(txt, vbCrLf)
@@ -605,6 +602,10 @@ Public Class frmAnimeOut
             Dim l1() As String = Split(t(1), ",")
             Dim l2() As String = Split(t(2), ",")
             Dim l3() As String = Split(t(3), ",")
+            If l0.Length < 10 Then Throw New IndexOutOfRangeException()
+            frmAnimeOut_m.animeOut_Header_Ids.Clear()
+            frmAnimeOut_m.animeOut_Parts_Ids.Clear()
+            frmAnimeOut_m.animeOut_Data_Ids.Clear()
 
             'settings
             frmAnimeOut_m.animeOut_OneLine = _data.getBooleanFromString(l0(0))

@@ -415,7 +415,7 @@ Public Class OutputAndSettingsTests
                            End Sub)
                    EvviLor.My.MyProject.Forms.frmAnimeOut.load_ids(p)
                    Assert.True(told)
-                   Assert.Empty(frmAnimeOut_m.animeOut_Data_Ids)
+                   Assert.Equal({203, 205, 206, 208, 228, 229}, frmAnimeOut_m.animeOut_Data_Ids.Cast(Of Object).Select(Function(o) CInt(o)))
                End Sub)
     End Sub
 
