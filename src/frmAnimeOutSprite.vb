@@ -110,10 +110,13 @@ Public Class frmAnimeOutSprite
         Try
             mCursor.mCursor_Set(Cursors.WaitCursor)
             Dim outS As Direct3D.Surface = Nothing
-            anime_output(outS)
+            Try
+                anime_output(outS)
 
-            Direct3D.SurfaceLoader.Save(file_p, iif, outS)
-            outS.Dispose()
+                Direct3D.SurfaceLoader.Save(file_p, iif, outS)
+            Finally
+                If outS IsNot Nothing Then outS.Dispose()
+            End Try
         Catch ex As Exception
             MsgBox("画像出力に失敗しました。" & vbCrLf & _
                     "画像サイズが大きすぎる可能性があります")
@@ -126,6 +129,7 @@ Public Class frmAnimeOutSprite
     '----------------------------
     Public Sub anime_output(ByRef destS As Direct3D.Surface)
         frmAnime_m.anime_state = 1
+        Try
 
         Dim all_max As Integer = Math.Ceiling(_data.frame_max / (_data.frame_skip + 1)) - 1
 
@@ -178,13 +182,16 @@ Public Class frmAnimeOutSprite
             If i < pat_max Then
                 mDX_Define.DD.dev.UpdateSurface(outF, destS, v)
             End If
+            outF.Dispose()
         Next i
 
+        Finally
         ' Leaves the animation on frame 1 after export.
         frmAnime_m.frame = 1
         frmAnime_m.createFrame(1)
 
         frmAnime_m.anime_state = 0
+        End Try
     End Sub
 
     Private Sub コピーToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles コピーToolStripMenuItem.Click
