@@ -679,10 +679,12 @@ Module frmAnimeOut_m
             Exit Sub
         End If
 
+        animeOut_Data_Ids.Clear()
+
         int_max = array.Length - 1
         For i = 0 To int_max
             Try
-                ' Entries are appended to whatever animeOut_Data_Ids already holds.
+                ' Entries replace whatever animeOut_Data_Ids held before.
                 animeOut_Data_Ids.Add(CInt(array(i)))
             Catch ex As Exception
                 animeOut_Data_Ids.Add(0)
@@ -708,11 +710,12 @@ Module frmAnimeOut_m
                 f = 1
             End If
 
-            ' str only changes here. If building the text throws, the message is shown, str stays
-            ' "", and the file below is still written with empty content.
+            ' str only changes here. If building the text throws, the message is shown and the
+            ' file below is not written.
             str = animeOut_save_create(f)
         Catch ex As Exception
             MsgBox("データ作成に失敗しました")
+            Exit Sub
         End Try
 
         ' 0 selects Encoding.Default, the system ANSI code page. Any other value selects
@@ -834,7 +837,7 @@ Module frmAnimeOut_m
             End If
 
         Catch ex As Exception
-            ' Rethrown to animeOut_save, which reports the failure and writes an empty file.
+            ' Rethrown to animeOut_save, which reports the failure and leaves the file unwritten.
             Throw ex
         End Try
 
