@@ -176,19 +176,19 @@ Module frmAnime_1_Move
                     If .chk_x Then
                         Dim i As Single
                         i = (.x - ani.w_x) / f2
-                        i *= ani.w_count
+                        i *= System.Math.Min(ani.w_count, f2)
                         frmAnime_m.data_ani_draw(ani.parts_no).X = ani.w_x + i
                     End If
                     If .chk_y Then
                         Dim i As Single
                         i = (.y - ani.w_y) / f2
-                        i *= ani.w_count
+                        i *= System.Math.Min(ani.w_count, f2)
                         frmAnime_m.data_ani_draw(ani.parts_no).Y = ani.w_y + i
                     End If
                     If .chk_z Then
                         Dim i As Single
                         i = (.z - ani.w_z) / f2
-                        i *= ani.w_count
+                        i *= System.Math.Min(ani.w_count, f2)
                         frmAnime_m.data_ani_draw(ani.parts_no).Z = ani.w_z + i
                     End If
                 End If
