@@ -418,13 +418,13 @@ Module frmAnime_2_Rotate
         ' per frame. w_simple_sng is the same field the acceleration and deceleration effects use.
         If _ani.w_simple_bln Then
             _ani.w_simple_sng += a
-            If _ani.w_simple_sng > b Then
+            If _ani.w_simple_sng >= b Then
                 _ani.w_simple_sng = b
                 _ani.w_simple_bln = False
             End If
         Else
             _ani.w_simple_sng -= a
-            If _ani.w_simple_sng < -b Then
+            If _ani.w_simple_sng <= -b Then
                 _ani.w_simple_sng = -b
                 _ani.w_simple_bln = True
             End If
