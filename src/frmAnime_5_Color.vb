@@ -24,7 +24,7 @@ Module frmAnime_5_Color
 
                 End If
                 Dim chkCount As Integer = ani.getActFrame()
-                If chkCount >= ani.w_count - 1 Then
+                If Math.Max(chkCount, 1) >= ani.w_count Then
                     Dim one_chk As Integer
                     ' Guards against division by zero.
                     If chkCount = 0 Then
@@ -41,9 +41,10 @@ Module frmAnime_5_Color
                         Dim da As Single = (.draw_color.A - ani.w_a) / one_chk
                         da = da * ani.w_count
                         ' Example: w_a 100, target 200, chkCount 4 gives 25 per frame, so frame 2
-                        ' gives 150. Only the upper bound 255 is clamped.
+                        ' gives 150. The result is clamped to 0 to 255.
                         a = ani.w_a + da
                         If a > 255 Then a = 255
+                        If a < 0 Then a = 0
                         data_ani_draw(ani.parts_no).A = a
 
                     End If
@@ -53,6 +54,7 @@ Module frmAnime_5_Color
                         dr = dr * ani.w_count
                         r = ani.w_r + dr
                         If r > 255 Then r = 255
+                        If r < 0 Then r = 0
 
                     Else
                         ' Channels that are not selected keep the part's current value.
@@ -64,6 +66,7 @@ Module frmAnime_5_Color
                         dg = dg * ani.w_count
                         g = ani.w_g + dg
                         If g > 255 Then g = 255
+                        If g < 0 Then g = 0
                     Else
                         g = data_ani_draw(ani.parts_no).DrawColor.G
                     End If
@@ -73,6 +76,7 @@ Module frmAnime_5_Color
                         db = db * ani.w_count
                         b = ani.w_b + db
                         If b > 255 Then b = 255
+                        If b < 0 Then b = 0
                     Else
                         b = data_ani_draw(ani.parts_no).DrawColor.B
                     End If
