@@ -788,6 +788,7 @@ Partial Public Class frmMain
             End With
             Call setFormData(id)
             Call setMainPicture()
+            save_f = True
         End If
     End Sub
 
@@ -814,6 +815,7 @@ Partial Public Class frmMain
             End With
             Call setFormData(id)
             Call setMainPicture()
+            save_f = True
         End If
     End Sub
     Private Sub numDivW_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numDivW.ValueChanged
