@@ -435,8 +435,9 @@ Partial Public Class frmMain
         End If
 
         mCursor_Set(Cursors.WaitCursor)
-        save_orverwrite()
-        save_f = False
+        If save_orverwrite() Then
+            save_f = False
+        End If
     End Sub
 
     Private Sub 名前を付けて保存ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 名前を付けて保存ToolStripMenuItem.Click
@@ -445,8 +446,9 @@ Partial Public Class frmMain
             Exit Sub
         End If
         mCursor_Set(Cursors.WaitCursor)
-        save_newname()
-        save_f = False
+        If save_newname() Then
+            save_f = False
+        End If
 
     End Sub
 
@@ -486,13 +488,17 @@ Partial Public Class frmMain
                 If data(i).UpdateTime = FileTimeStr Then Continue For
 
                 Try
-                    mBitmap.mBitmap_Dispose(data(i).bmp_src)
                     ' The file is read through a stream that is closed right away, so it is not
                     ' held open between ticks while the paint program saves over it.
                     Dim fs As New IO.FileStream(filePath, IO.FileMode.Open, IO.FileAccess.Read)
-                    Dim bmp As Bitmap = Bitmap.FromStream(fs)
-                    fs.Close()
-                    fs.Dispose()
+                    Dim bmp As Bitmap
+                    Try
+                        bmp = Bitmap.FromStream(fs)
+                    Finally
+                        fs.Close()
+                        fs.Dispose()
+                    End Try
+                    mBitmap.mBitmap_Dispose(data(i).bmp_src)
                     With data(i)
                         ' UpdateTime is only advanced after a successful read, so a file caught
                         ' mid-write is tried again on the next tick.

@@ -92,6 +92,12 @@ Public Class FileAndPartsTests
                    f.名前を付けて保存ToolStripMenuItem.PerformClick()
                    Assert.Equal(_com.data_read(path), _com.data_read(other))
                    Assert.Equal(other, _com.now_filename)
+
+                   ' A cancelled Save As leaves the document marked as changed.
+                   _com.save_f = True
+                   Ui.AnswerNextDialog("Cancel")
+                   f.名前を付けて保存ToolStripMenuItem.PerformClick()
+                   Assert.True(_com.save_f)
                End Sub)
     End Sub
 
