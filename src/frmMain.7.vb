@@ -49,6 +49,7 @@ Partial Public Class frmMain
                 saveType = ImageFileFormat.Png
         End Select
 
+        Dim sf As Surface = Nothing
         Try
 
             ' The timer is off during the render and copy so a tick cannot redraw the main surface
@@ -64,7 +65,6 @@ Partial Public Class frmMain
 
 
             Dim rectSrc As Rectangle = New Rectangle(0, 0, _data.screenW, _data.screenH)
-            Dim sf As Surface = Nothing
 
             ' Point filtering scales the canvas to w x h by taking the nearest source pixel. For
             ' example, an 800x600 canvas saved at 400x300 keeps every second pixel in each
@@ -91,6 +91,8 @@ Partial Public Class frmMain
 
         End Try
 
+
+        If sf IsNot Nothing Then sf.Dispose()
 
         ' The cursor is reset after both success and failure, because the Catch block does not
         ' leave the Sub.
@@ -128,12 +130,15 @@ Partial Public Class frmMain
         If id < 0 Then
             Exit Sub
         End If
+        Dim fdlg As FontDialog = Nothing
+        Dim fnt As System.Drawing.Font = Nothing
         Try
             'Wait カーソル
             mCursor.mCursor_Set(Cursors.WaitCursor)
-            Dim fdlg As New FontDialog()
+            fdlg = New FontDialog()
 
-            fdlg.Font = getFont(id)
+            fnt = getFont(id)
+            fdlg.Font = fnt
 
 
             '存在しないフォントを選択 したとき、警告メッセージを表示する
@@ -173,6 +178,10 @@ Partial Public Class frmMain
 
 
         End Try
+
+        If fdlg IsNot Nothing Then fdlg.Dispose()
+        If fnt IsNot Nothing Then fnt.Dispose()
+        mCursor.mCursor_Set(Cursors.Default)
 
     End Sub
 
