@@ -32,9 +32,23 @@ Public Class frmPath
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        ' All values are copied into _data before any folder is created or the settings are saved.
-        ' If a folder cannot be created, the exception skips ini_save and Close, but _data already
-        ' holds the new values.
+        ' Folders are created before any value is copied into _data. If a folder cannot be created,
+        ' a message is shown and _data keeps its previous values.
+        ' The image editor entry is left out because it names a file, not a folder.
+        If chkAutoCreate.Checked Then
+            Try
+                CheckCreate_Folder(Application.StartupPath & txtData.Text)
+                CheckCreate_Folder(Application.StartupPath & txtSozai.Text)
+                CheckCreate_Folder(Application.StartupPath & txtModel.Text)
+                CheckCreate_Folder(Application.StartupPath & txtPicOut.Text)
+                CheckCreate_Folder(Application.StartupPath & txtVri_out.Text)
+                CheckCreate_Folder(Application.StartupPath & txtCsv_Out.Text)
+            Catch ex As Exception
+                MessageBox.Show(Me, ex.Message)
+                Exit Sub
+            End Try
+        End If
+
         _data.data_path = Application.StartupPath & txtData.Text
         _data.sozai_path = Application.StartupPath & txtSozai.Text
         _data.model_path = Application.StartupPath & txtModel.Text
@@ -43,16 +57,6 @@ Public Class frmPath
         _data.animeCsv_path = Application.StartupPath & txtCsv_Out.Text
         _data.paintSoft_path = txtSoft.Text
 
-
-        ' The image editor entry is left out because it names a file, not a folder.
-        If chkAutoCreate.Checked Then
-            CheckCreate_Folder(_data.data_path)
-            CheckCreate_Folder(_data.sozai_path)
-            CheckCreate_Folder(_data.model_path)
-            CheckCreate_Folder(_data.picOut_path)
-            CheckCreate_Folder(_data.animeVid_path)
-            CheckCreate_Folder(_data.animeCsv_path)
-        End If
 
         _com.ini_save()
         Me.Close()
@@ -74,12 +78,12 @@ Public Class frmPath
         Dim op As New OpenFileDialog
         Dim dirName As String
 
-        ' An empty box starts the dialog in Program Files. Otherwise the stored exe path is given
-        ' as the start location.
+        ' An empty box starts the dialog in Program Files. Otherwise the folder of the stored exe
+        ' path is given as the start location.
         If txtSoft.Text = "" Then
             dirName = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
         Else
-            dirName = txtSoft.Text
+            dirName = IO.Path.GetDirectoryName(txtSoft.Text)
         End If
 
         op.Filter = "EXEファイル|*.exe"

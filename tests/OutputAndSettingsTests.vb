@@ -491,10 +491,34 @@ Public Class OutputAndSettingsTests
                        Assert.Equal(Application.StartupPath & "\" & name & "\", _data.picOut_path)
                        Assert.True(IO.Directory.Exists(IO.Path.Combine(Application.StartupPath, name)))
                        Assert.Equal("\" & name & "\", iniValue("picture_out_path"))
+
+                       ' A folder that cannot be made is reported, and the window and the paths stay.
+                       IO.File.WriteAllText(IO.Path.Combine(Application.StartupPath, name & ".file"), "")
+                       Dim thrown As Exception = Nothing
+                       Dim stayed As Boolean = False, told As Boolean = False
+                       onModal(Function(m) TypeOf m Is frmPath,
+                               Sub(m)
+                                   Dim pf As frmPath = DirectCast(m, frmPath)
+                                   pf.txtPicOut.Text = "\" & name & ".file\sub\"
+                                   pf.chkAutoCreate.Checked = True
+                                   onModal(Function(box) box IsNot pf, Sub(box)
+                                                                          told = True
+                                                                          box.Close()
+                                                                      End Sub)
+                                   thrown = Record.Exception(Sub() pf.btnOK.PerformClick())
+                                   stayed = pf.Visible
+                                   pf.Close()
+                               End Sub)
+                       f.フォルダ設定ToolStripMenuItem.PerformClick()
+                       Assert.Null(thrown)
+                       Assert.True(told)
+                       Assert.True(stayed)
+                       Assert.Equal(Application.StartupPath & "\" & name & "\", _data.picOut_path)
                    Finally
                        _data.picOut_path = old
                        _com.ini_save()
                        IO.Directory.Delete(IO.Path.Combine(Application.StartupPath, name))
+                       IO.File.Delete(IO.Path.Combine(Application.StartupPath, name & ".file"))
                    End Try
                End Sub)
     End Sub
