@@ -1,8 +1,8 @@
 Module mAction
 
     ''' <summary>
-    ''' Inertia.Y grows 0.0098 per call and stops once it passes G_MAX. The cap can be passed by one
-    ''' step, e.g. 0.098 becomes 0.1078.
+    ''' Inertia.Y falls 0.0098 per call and stops once it passes -G_MAX. The cap can be passed by one
+    ''' step, e.g. -0.098 becomes -0.1078.
     ''' </summary>
     Dim G As Single = 9.8 / 1000
     Dim G_MAX As Single = 0.1
@@ -17,8 +17,8 @@ Module mAction
         For i As Integer = 0 To ModelBB.Length - 1
             With ModelBB(i)
                 If .Gravity Then
-                    If .Inertia.Y <= G_MAX Then
-                        .Inertia.Y += G
+                    If .Inertia.Y >= -G_MAX Then
+                        .Inertia.Y -= G
                     End If
                 End If
             End With
