@@ -54,7 +54,7 @@ Public Module mAnimation
             Dim wInt As Integer
             wInt = Up / (360 / .stTex.DivH) - 0.5F
 
-            If wInt = 4 Then .Ani.Num.Y = 0 Else .Ani.Num.Y = wInt
+            If wInt >= .stTex.DivH Then .Ani.Num.Y = 0 Else .Ani.Num.Y = wInt
         End With
     End Sub
 
