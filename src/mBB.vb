@@ -39,6 +39,7 @@ Module mBB
 
         '背景透過----------------------------------------------------------------
         BB.stTex.Tex = Texture.FromBitmap(DD.dev, bmp, Usage.None, Pool.Managed)
+        bmp.Dispose()
         '------------------------------------------------------------------------
 
         BB.Ani.Div.Width = BB.stTex.DivW
@@ -66,7 +67,9 @@ Module mBB
         'BMPクローン
         bmp = CType(BB.bmp.Clone, System.Drawing.Bitmap)
         bmp.MakeTransparent(CType(BB.TP.C, System.Drawing.Color))
+        If Not BB.stTex.Tex Is Nothing Then BB.stTex.Tex.Dispose()
         BB.stTex.Tex = Texture.FromBitmap(DD.dev, bmp, Usage.None, Pool.Managed)
+        bmp.Dispose()
 
     End Sub
 
@@ -209,6 +212,7 @@ Module mBB
                         Next
                     End If
                 End With
+                If Not Model(i).bmp Is Nothing Then Model(i).bmp.Dispose()
                 mTexture_DisposeOne(Model(i).stTex.Tex)
             Next
             Model = Nothing
