@@ -121,8 +121,9 @@ Module mBitmap
         Dim byte4 As Integer '1ピクセルに必要なバイト数を4
         byte4 = 4
 
+        Dim bmd As Imaging.BitmapData = Nothing
         Try
-            Dim bmd As Imaging.BitmapData = bmp.LockBits( _
+            bmd = bmp.LockBits( _
             New Rectangle(0, 0, bmp.Width, bmp.Height), _
             System.Drawing.Imaging.ImageLockMode.ReadWrite, _
             bmp.PixelFormat)
@@ -158,11 +159,14 @@ Module mBitmap
                 Marshal.Copy(arData, 0, nOffset, arData.Length)
 
             bmp.UnlockBits(bmd)
+            bmd = Nothing
 
             arData = Nothing
 
         Catch ex As Exception
-            System.Diagnostics.Debugger.Break()
+            If bmd IsNot Nothing Then bmp.UnlockBits(bmd)
+            If System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
+            Throw
         End Try
     End Sub
 
