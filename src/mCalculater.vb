@@ -136,13 +136,13 @@ Module mCalculater
         Return aa
     End Function
     Public Function GetSin(ByVal Height As Single, ByVal Shahen As Single) As Single
-        Return Math.Sin(Height / Shahen)
+        Return Height / Shahen
     End Function
     Public Function GetCos(ByVal Width As Single, ByVal Shahen As Single) As Single
-        Return Math.Cos(Width / Shahen)
+        Return Width / Shahen
     End Function
     Public Function GetTan(ByVal Height As Single, ByVal Width As Single) As Single
-        Return Math.Tan(Height / Width)
+        Return Height / Width
     End Function
     Public Function GetWidth(ByVal Sin As Single, ByVal Height As Single) As Single
         Return Sin * Height
