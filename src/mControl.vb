@@ -21,8 +21,8 @@ Module mControl
         Next
     End Sub
     ''' <summary>
-    ''' Descends only into GroupBox and TabPage, and changes only fields with exactly 3 decimal
-    ''' places.
+    ''' Descends only into GroupBox, TabControl and TabPage, and changes only fields with exactly 3
+    ''' decimal places.
     ''' </summary>
     Public Sub mSet_Increment(ByRef inControl As Control, ByVal Value As Single)
         For Each ct As Object In inControl.Controls
@@ -33,7 +33,7 @@ Module mControl
                 End If
             ElseIf TypeOf ct Is GroupBox Then
                 mSet_Increment(ct, Value)
-            ElseIf TypeOf ct Is TabPage Then
+            ElseIf TypeOf ct Is TabPage OrElse TypeOf ct Is TabControl Then
                 mSet_Increment(ct, Value)
             End If
         Next
