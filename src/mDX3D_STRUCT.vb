@@ -144,6 +144,9 @@ Public Structure stModelBillBoard
     '---METHOD---
     Sub Dispose()
         mTexture_DisposeOne(stTex.Tex)
+        If Not IsNothing(stTexFilter) Then mTexture_DisposeOne(stTexFilter.Tex)
+        If bmp IsNot Nothing Then bmp.Dispose()
+        If bmpFilter IsNot Nothing Then bmpFilter.Dispose()
     End Sub
 
 End Structure
