@@ -41,7 +41,7 @@ Public Module mDX_Define
     Public VecM010 As New Microsoft.DirectX.Vector3(0, -1, 0)
     Public VecM011 As New Microsoft.DirectX.Vector3(0, -1, -1)
     Public VecM100 As New Microsoft.DirectX.Vector3(-1, 0, 0)
-    Public VecM101 As New Microsoft.DirectX.Vector3(-1, 0, 1)
+    Public VecM101 As New Microsoft.DirectX.Vector3(-1, 0, -1)
     Public VecM110 As New Microsoft.DirectX.Vector3(-1, -1, 0)
     Public VecM111 As New Microsoft.DirectX.Vector3(-1, -1, -1)
 
