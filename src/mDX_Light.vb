@@ -78,7 +78,6 @@ Module mDX_Light
     Public Sub mLightRotate(ByRef dev As Device, ByVal n As Integer)
 
         Dim cnt As Integer = System.Environment.TickCount
-        cnt = 0
         Dim Dir As Vector3
 
         Dir.X = -Cos(cnt / 1.0F)
