@@ -38,7 +38,7 @@ Public Module mFile
         Try
             str1 = ""
             Do While sr.Peek <> -1
-                strget = CStr(Chr(sr.Read)) '１バイト読み込む
+                strget = CStr(ChrW(sr.Read)) '１バイト読み込む
                 If strget = "," Then Exit Do
                 If strget = vbCr OrElse strget = vbLf OrElse strget = vbCrLf Then
                     ' One more character is read and dropped, so a CR LF pair counts as one break.
@@ -48,11 +48,9 @@ Public Module mFile
                 End If
                 str1 &= strget
             Loop
-            sr.Close()
-            sr.Dispose()
-            sr = Nothing
         Catch ex As Exception
-            Diagnostics.Debugger.Break()
+            If Diagnostics.Debugger.IsAttached Then Diagnostics.Debugger.Break()
+            Throw
         End Try
 
         Return str1
