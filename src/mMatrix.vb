@@ -44,7 +44,7 @@ Public Module mMatrix
     ''' <returns>mtに設定されているX軸周りの角度sin(rad)</returns>
     ''' <remarks>createRotationZ,,,,でset_rad後に使用可能</remarks>
     Public Function Get_MT_SinX_Rad(ByRef mt As Matrix) As Single
-        Return CSng(System.Math.Acos(mt.M23))
+        Return CSng(System.Math.Asin(mt.M23))
     End Function
     ''' <summary>
     ''' mtを参照
@@ -53,7 +53,7 @@ Public Module mMatrix
     ''' <returns>mtに設定されているY軸周りの角度sin(rad)</returns>
     ''' <remarks>createRotationZ,,,,でset_rad後に使用可能</remarks>
     Public Function Get_MT_SinY_Rad(ByRef mt As Matrix) As Single
-        Return CSng(System.Math.Acos(mt.M31))
+        Return CSng(System.Math.Asin(mt.M31))
     End Function
     ''' <summary>
     ''' mtを参照
@@ -62,7 +62,7 @@ Public Module mMatrix
     ''' <returns>mtに設定されているZ軸周りの角度sin(rad)</returns>
     ''' <remarks>createRotationZ,,,,でset_rad後に使用可能</remarks>
     Public Function Get_MT_SinZ_Rad(ByRef mt As Matrix) As Single
-        Return CSng(System.Math.Acos(mt.M12))
+        Return CSng(System.Math.Asin(mt.M12))
     End Function
 
     ''' <summary>
