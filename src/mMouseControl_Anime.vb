@@ -20,7 +20,7 @@ Module mMouseControl_Anime
         End If
         t_mx = d.X - t_mx
         t_my = d.Y - t_my
-        With frmAnime
+        With frmMain
             .formEnable = False
             With frmMain
                 .numX.Value = d.X
