@@ -39,6 +39,8 @@ Module mShaderManager
         Try
 
 
+            If (shader Is Nothing) Then shader = New cShader(7) {}
+
             '_____________________________________________________________________
             '[ 各シェーダーを作成 ]
             '
@@ -116,6 +118,7 @@ Module mShaderManager
             ' Setting the array to Nothing makes a second call do nothing. mShader_set still
             ' indexes shader, so shader_CanUse has to be False after this runs.
             shader = Nothing
+            shader_CanUse = False
         End If
 
     End Sub
