@@ -71,6 +71,9 @@ Module mText
         End With
 
         ' DrawText needs this to have run first; until then MyFont is Nothing.
+        If MyFont IsNot Nothing Then
+            MyFont.Dispose()
+        End If
         MyFont = New Microsoft.DirectX.Direct3D.Font(dev, desc)
     End Sub
 
