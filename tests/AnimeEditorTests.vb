@@ -1,7 +1,7 @@
 Imports EvviLor
 Imports System.Runtime.ExceptionServices
 
-''' <summary>Jobs 12–16: the animation editor (frmAnime), opened from the main window's アニメ.</summary>
+''' <summary>The animation editor (frmAnime), opened from the main window's アニメ.</summary>
 Public Class AnimeEditorTests
     ''' <summary>A new document (新規作成, Yes) with two picture parts at 256,256.</summary>
     Private Function twoParts() As frmMain

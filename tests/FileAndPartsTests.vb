@@ -1,6 +1,6 @@
 Imports EvviLor
 
-''' <summary>Jobs 2 and 3: the ファイル menu (new, load, save) and the parts list buttons.</summary>
+''' <summary>The ファイル menu (new, load, save) and the parts list buttons.</summary>
 Public Class FileAndPartsTests
     ''' <summary>Starts from the program's own 新規作成, answered Yes.</summary>
     Private Function newDocument() As frmMain
@@ -70,7 +70,7 @@ Public Class FileAndPartsTests
                    f.btnAdd.PerformClick()
                    f.btnAdd.PerformClick()
                    _data.data(1).Name = "second"
-                   Dim path As String = Ui.TempFile("job2.vrt")
+                   Dim path As String = Ui.TempFile("saved.vrt")
                    Ui.AnswerNextDialog("Save", path)
                    f.上書き保存ToolStripMenuItem.PerformClick()
                    Assert.StartsWith("vrt9" & vbCrLf, _com.data_read(path))

@@ -2,7 +2,7 @@ Imports EvviLor
 Imports Rgba32 = SixLabors.ImageSharp.PixelFormats.Rgba32
 Imports Gif = SixLabors.ImageSharp.Image(Of SixLabors.ImageSharp.PixelFormats.Rgba32)
 
-''' <summary>Jobs 8 to 11: the 出力 menu, the 設定 menu, スペックチェック, サブ画面, 終了 and the status bar.</summary>
+''' <summary>The 出力 menu, the 設定 menu, スペックチェック, サブ画面, 終了 and the status bar.</summary>
 Public Class OutputAndSettingsTests
     Private Shared ReadOnly back As Color = Color.FromArgb(255, 10, 200, 30)
 
