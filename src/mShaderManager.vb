@@ -5,7 +5,7 @@ Module mShaderManager
     ''' <summary>
     ''' Eight slots (0..7). mShader_init fills 0..6 and leaves slot SHADER_NO_MAX as Nothing.
     ''' </summary>
-    Public shader() As cShader = New cShader(7) {}
+    Public shader() As cShader = New cShader(SHADER_NO_MAX) {}
     Public shader_CanUse As Boolean = False
 
 #Region "単純な番号"
@@ -39,7 +39,7 @@ Module mShaderManager
         Try
 
 
-            If (shader Is Nothing) Then shader = New cShader(7) {}
+            If (shader Is Nothing) Then shader = New cShader(SHADER_NO_MAX) {}
 
             '_____________________________________________________________________
             '[ 各シェーダーを作成 ]
