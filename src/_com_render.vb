@@ -156,7 +156,7 @@ Module _com_render
         mLightSet_Direction(DD.dev, 0, light_AngleX, light_AngleY)
         ' The ground grid is drawn only when the selected part is 3D.
         If select_id >= 0 Then
-            If d(select_id).PartsType = 3 Then
+            If d(select_id).PartsType = TYPE_3D Then
                 mLine_DrawGround()
             End If
         End If
@@ -197,14 +197,14 @@ Module _com_render
     Public Sub draw_parts_sub(ByRef d As stData, Optional ByRef zClear As Boolean = False)
         If d.visible = 0 Then Exit Sub
         Dim color As Color = d.getDrawcolor
-        If d.PartsType = 1 Or d.PartsType = 2 Then
+        If d.PartsType = TYPE_PICTURE Or d.PartsType = TYPE_TEXT Then
             If d.spr IsNot Nothing Then
                 Dim sis As SizeF = d.getZoomSize
                 d.prepare_DrawSpr()
                 d.spr.draw(d.X + d.X_hosei_anime, d.Y + d.Y_hosei_anime, d.AngleX + d.angX_hosei_anime, CType(sis, Drawing.SizeF), (d.Filter), color)
                 zClear = True
             End If
-        ElseIf d.PartsType = 3 Then
+        ElseIf d.PartsType = TYPE_3D Then
             ' The depth buffer is cleared once per run of 3D parts that follows sprites, not
             ' before each 3D part.
             If zClear Then
@@ -237,7 +237,7 @@ Module _com_render
             If moving Then Exit Sub
         End If
 
-        If d.PartsType = 3 Then
+        If d.PartsType = TYPE_3D Then
             'boneAnimeは枠追従しない。
             Exit Sub
         End If
@@ -276,7 +276,7 @@ Module _com_render
         ' The depth test is switched off so the axes show through the model; this method does not
         ' switch it back on.
         DD.dev.SetRenderState(Microsoft.DirectX.Direct3D.RenderStates.ZEnable, False)
-        If d.PartsType = 3 Then
+        If d.PartsType = TYPE_3D Then
             mLine_DrawXYZ(New Vector3(d.X + d.X_hosei_anime, d.Y + d.Y_hosei_anime, d.Z + d.Z_hosei_anime))
         End If
     End Sub
@@ -296,7 +296,7 @@ Module _com_render
                 ' Alpha is scaled by fade: A 200 and fade 0.5 give 100; a fade outside 0 to 1
                 ' gives an alpha outside 0 to 255, which FromArgb rejects.
                 color = Color.FromArgb(color.A * fade, color.R, color.G, color.B)
-                If .PartsType = 1 Or .PartsType = 2 Then
+                If .PartsType = TYPE_PICTURE Or .PartsType = TYPE_TEXT Then
                     If .spr IsNot Nothing Then
                         Dim sis As SizeF = .getZoomSize
                         .prepare_DrawSpr()

@@ -71,7 +71,7 @@ Module _data
             FileName = ""
             Name = _name
             UpdateTime = ""
-            PartsType = 0
+            PartsType = TYPE_NONE
             X = 0
             Y = 0
             Z = 0
@@ -293,13 +293,13 @@ Module _data
         ''' </summary>
         Public Sub changeTexDiv()
             With Me
-                If .PartsType = 1 Then
+                If .PartsType = TYPE_PICTURE Then
                     .spr.tex.setDiv(.DivW, .DivH)
 
-                ElseIf .PartsType = 2 Then
+                ElseIf .PartsType = TYPE_TEXT Then
                     .spr.tex.setDiv(.DivW, .DivH)
 
-                ElseIf .PartsType = 3 Then
+                ElseIf .PartsType = TYPE_3D Then
                     .plateTexture.change_Div(.DivW, .DivH)
                     .plateTexture.create_Vbuf()
 

@@ -50,7 +50,7 @@ Partial Public Class frmAnime
 
                 ' Type 3 parts move by a delta from the drag start (moving_DEF). Other parts jump
                 ' to the mapped cursor position and keep their current Z.
-                If _data.data(part_s).PartsType = 3 Then
+                If _data.data(part_s).PartsType = TYPE_3D Then
                     p = getPos(_data.data(part_s).PartsType, _
                                                      mMouseControl.moving_S, _
                                                      mMouseControl.moving_E, _
@@ -106,7 +106,7 @@ Partial Public Class frmAnime
 
             ElseIf .isParticle() Then
 
-                If _data.data(part_s).PartsType = 3 Then
+                If _data.data(part_s).PartsType = TYPE_3D Then
                     p = getPos(_data.data(part_s).PartsType, _
                                                      mMouseControl.moving_S, _
                                                      mMouseControl.moving_E, _

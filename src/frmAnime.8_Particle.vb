@@ -169,7 +169,7 @@ Module frmAnime_8_Particle
                         ' the last call.
                         vec.Subtract(.p_pos)
                         vec.Multiply(-1)
-                        If ani.type_particle.PartsType = 3 Then
+                        If ani.type_particle.PartsType = TYPE_3D Then
                             Dim xyRad As Single = Math.Atan2(vec.Y, vec.X)
                             Dim xzRad As Single = Math.Atan2(vec.Y, vec.Z)
                             .p_angle.Z = Geometry.RadianToDegree(xyRad)

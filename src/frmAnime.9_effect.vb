@@ -30,7 +30,7 @@ Module frmAnime_9_effect
         If ani.parts_no < 0 Then Exit Sub
         ' A part-level effect is never applied to a part whose PartsType is 3.
         If ani.type_effect.target = 0 Then
-            If frmAnime_m.data_ani_draw(ani.parts_no).PartsType = 3 Then Exit Sub
+            If frmAnime_m.data_ani_draw(ani.parts_no).PartsType = TYPE_3D Then Exit Sub
         End If
 
         With ani.type_effect

@@ -219,7 +219,7 @@ Module frmAnime_1_Move
                     frmAnime_m.data_ani_draw(ani.parts_no).X = frmAnime_1_Move_Func.mFunc_move(ani, 0)
                     ' For PartsType 3 the formula result is scaled down by 100 before the offset
                     ' is added. The offset itself is not scaled.
-                    If frmAnime_m.data_ani_draw(ani.parts_no).PartsType = 3 Then
+                    If frmAnime_m.data_ani_draw(ani.parts_no).PartsType = TYPE_3D Then
                         frmAnime_m.data_ani_draw(ani.parts_no).X /= 100
                         frmAnime_m.data_ani_draw(ani.parts_no).X += .func_hosei_X
                     Else
@@ -229,7 +229,7 @@ Module frmAnime_1_Move
 
                 If .chk_func_y Then
                     frmAnime_m.data_ani_draw(ani.parts_no).Y = frmAnime_1_Move_Func.mFunc_move(ani, 1)
-                    If frmAnime_m.data_ani_draw(ani.parts_no).PartsType = 3 Then
+                    If frmAnime_m.data_ani_draw(ani.parts_no).PartsType = TYPE_3D Then
                         frmAnime_m.data_ani_draw(ani.parts_no).Y /= 100
                         frmAnime_m.data_ani_draw(ani.parts_no).Y += .func_hosei_Y
                     Else
@@ -239,7 +239,7 @@ Module frmAnime_1_Move
 
                 If .chk_func_z Then
                     frmAnime_m.data_ani_draw(ani.parts_no).Z = frmAnime_1_Move_Func.mFunc_move(ani, 2)
-                    If frmAnime_m.data_ani_draw(ani.parts_no).PartsType = 3 Then
+                    If frmAnime_m.data_ani_draw(ani.parts_no).PartsType = TYPE_3D Then
                         frmAnime_m.data_ani_draw(ani.parts_no).Z /= 100
                         frmAnime_m.data_ani_draw(ani.parts_no).Z += .func_hosei_Z
                     Else
@@ -426,7 +426,7 @@ Module frmAnime_1_Move
 
         ' Applied after the Select to all three offsets, including axes this pattern did not
         ' write.
-        If frmAnime_m.data_ani_draw(id).PartsType = 3 Then
+        If frmAnime_m.data_ani_draw(id).PartsType = TYPE_3D Then
             frmAnime_m.data_ani_draw(id).X_hosei_anime /= 50
             frmAnime_m.data_ani_draw(id).Y_hosei_anime /= 50
             frmAnime_m.data_ani_draw(id).Z_hosei_anime /= 50
@@ -485,7 +485,7 @@ Module frmAnime_1_Move
 
             Dim speed As Single = _ani.type_move.direction_speed
 
-            If .PartsType <> 3 Then
+            If .PartsType <> TYPE_3D Then
                 Dim move_x As Double = System.Math.Cos(rad_x) * speed
                 Dim move_y As Double = System.Math.Sin(rad_x) * speed
                 .X += move_x
@@ -512,7 +512,7 @@ Module frmAnime_1_Move
 
             Dim speed As Single = _ani.type_move.Parts_Speed
 
-            If .PartsType <> 3 Then
+            If .PartsType <> TYPE_3D Then
                 Dim move_x As Double = System.Math.Cos(Rad) * speed
                 Dim move_y As Double = System.Math.Sin(Rad) * speed
                 Dim len As Single = (New Vector2(V_X, V_Y)).Length

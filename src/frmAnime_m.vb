@@ -1068,7 +1068,7 @@ Module frmAnime_m
             Dim oy As Single
 
             ''ポリゴン以外
-            If .PartsType = 1 Or .PartsType = 2 Then
+            If .PartsType = TYPE_PICTURE Or .PartsType = TYPE_TEXT Then
                 ' Sprite parts get a ghost only when a relevant axis box is checked. For rotation
                 ' only chk_x counts, and x is used as the 2D angle. Each block overwrites wf, but
                 ' act_type allows at most one of them to match.
@@ -1123,7 +1123,7 @@ Module frmAnime_m
                         .spr.draw(start.X, start.Y, oy, outSize, .Filter, c)
                     End If
                 End If
-            ElseIf .PartsType = 3 Then
+            ElseIf .PartsType = TYPE_3D Then
                 ' The Z-buffer is cleared so the ghost is not hidden behind the part already
                 ' drawn.
                 DD.clear_Zbuffer()

@@ -63,7 +63,7 @@ Partial Public Class frmMain
 
                 ' PartsType 3 parts get no sprite and keep spr as Nothing after the disposal
                 ' above.
-                If .PartsType <> 3 Then
+                If .PartsType <> TYPE_3D Then
                     data(id).spr = New cSprite(DD.dev, data(id).bmp)
                     .spr.tex.setDiv(.DivW, .DivH)
                 End If
@@ -466,12 +466,12 @@ Partial Public Class frmMain
                 Dim id2 As Integer = Me.listParts.SelectedIndices(i)
                 ' Other selected parts move only when they are on the same side of PartsType 3 as
                 ' the first part, so 3D and 2D parts are not moved together.
-                If data(id).PartsType = 3 Then
-                    If data(id2).PartsType = 3 Then
+                If data(id).PartsType = TYPE_3D Then
+                    If data(id2).PartsType = TYPE_3D Then
                         data(id2).X += ofs
                     End If
                 Else
-                    If data(id2).PartsType <> 3 Then
+                    If data(id2).PartsType <> TYPE_3D Then
                         data(id2).X += ofs
                     End If
 
@@ -495,12 +495,12 @@ Partial Public Class frmMain
         If Me.listParts.SelectedIndices.Count >= 2 Then
             For i As Integer = 1 To Me.listParts.SelectedIndices.Count - 1
                 Dim id2 As Integer = Me.listParts.SelectedIndices(i)
-                If data(id).PartsType = 3 Then
-                    If data(id2).PartsType = 3 Then
+                If data(id).PartsType = TYPE_3D Then
+                    If data(id2).PartsType = TYPE_3D Then
                         data(id2).Y += ofs
                     End If
                 Else
-                    If data(id2).PartsType <> 3 Then
+                    If data(id2).PartsType <> TYPE_3D Then
                         data(id2).Y += ofs
                     End If
 
@@ -525,12 +525,12 @@ Partial Public Class frmMain
         If Me.listParts.SelectedIndices.Count >= 2 Then
             For i As Integer = 1 To Me.listParts.SelectedIndices.Count - 1
                 Dim id2 As Integer = Me.listParts.SelectedIndices(i)
-                If data(id).PartsType = 3 Then
-                    If data(id2).PartsType = 3 Then
+                If data(id).PartsType = TYPE_3D Then
+                    If data(id2).PartsType = TYPE_3D Then
                         data(id2).Z += ofs
                     End If
                 Else
-                    If data(id2).PartsType <> 3 Then
+                    If data(id2).PartsType <> TYPE_3D Then
                         data(id2).Z += ofs
                     End If
 
@@ -564,15 +564,15 @@ Partial Public Class frmMain
         If Me.listParts.SelectedIndices.Count >= 2 Then
             For i As Integer = 1 To Me.listParts.SelectedIndices.Count - 1
                 Dim id2 As Integer = Me.listParts.SelectedIndices(i)
-                If data(id).PartsType = 3 Then
-                    If data(id2).PartsType = 3 Then
+                If data(id).PartsType = TYPE_3D Then
+                    If data(id2).PartsType = TYPE_3D Then
                         ' Each other part's angle is normalised after the offset is added, not
                         ' before.
                         v = _com.getAngle(data(id2).AngleX + ofs)
                         data(id2).AngleX = v
                     End If
                 Else
-                    If data(id2).PartsType <> 3 Then
+                    If data(id2).PartsType <> TYPE_3D Then
                         v = _com.getAngle(data(id2).AngleX + ofs)
                         data(id2).AngleX = v
                     End If
@@ -601,13 +601,13 @@ Partial Public Class frmMain
         If Me.listParts.SelectedIndices.Count >= 2 Then
             For i As Integer = 1 To Me.listParts.SelectedIndices.Count - 1
                 Dim id2 As Integer = Me.listParts.SelectedIndices(i)
-                If data(id).PartsType = 3 Then
-                    If data(id2).PartsType = 3 Then
+                If data(id).PartsType = TYPE_3D Then
+                    If data(id2).PartsType = TYPE_3D Then
                         v = _com.getAngle(data(id2).AngleY + ofs)
                         data(id2).AngleY = v
                     End If
                 Else
-                    If data(id2).PartsType <> 3 Then
+                    If data(id2).PartsType <> TYPE_3D Then
                         v = _com.getAngle(data(id2).AngleY + ofs)
                         data(id2).AngleY = v
                     End If
@@ -636,13 +636,13 @@ Partial Public Class frmMain
         If Me.listParts.SelectedIndices.Count >= 2 Then
             For i As Integer = 1 To Me.listParts.SelectedIndices.Count - 1
                 Dim id2 As Integer = Me.listParts.SelectedIndices(i)
-                If data(id).PartsType = 3 Then
-                    If data(id2).PartsType = 3 Then
+                If data(id).PartsType = TYPE_3D Then
+                    If data(id2).PartsType = TYPE_3D Then
                         v = _com.getAngle(data(id2).AngleZ + ofs)
                         data(id2).AngleZ = v
                     End If
                 Else
-                    If data(id2).PartsType <> 3 Then
+                    If data(id2).PartsType <> TYPE_3D Then
                         v = _com.getAngle(data(id2).AngleZ + ofs)
                         data(id2).AngleZ = v
                     End If

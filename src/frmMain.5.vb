@@ -137,7 +137,7 @@ Partial Public Class frmMain
 
             .UpdateTime = ""
             ' A part becomes a text part only when there is a name to draw.
-            .PartsType = 2
+            .PartsType = TYPE_TEXT
 
             'サイズを取得
             measure_g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
@@ -206,7 +206,7 @@ Partial Public Class frmMain
         'フォームコントロール制御
         Call setFormEnable()
 
-        If _data.data(id).PartsType = 3 Then
+        If _data.data(id).PartsType = TYPE_3D Then
             Call show_frm3d()
         Else
             close_frm3d()
@@ -370,7 +370,7 @@ Partial Public Class frmMain
         Call setFormEnable()
 
         'add 2.2.2.0 ;
-        If (_data.data(index).PartsType = 3) Then
+        If (_data.data(index).PartsType = TYPE_3D) Then
             If (_data.data(index).FileName = "") Then
                 Call show_frm3d()
             Else
@@ -649,12 +649,12 @@ Partial Public Class frmMain
                 ' Only parts of the same kind as the primary are scaled: type 3 with type 3, other
                 ' types with other types. With the aspect lock on, Y and Z are still copied from X
                 ' even for parts that were not scaled.
-                If (_data.data(id).PartsType = 3) Then
-                    If (_data.data(picturenum).PartsType = 3) Then
+                If (_data.data(id).PartsType = TYPE_3D) Then
+                    If (_data.data(picturenum).PartsType = TYPE_3D) Then
                         _data.data(picturenum).ZoomX *= rate
                     End If
                 Else
-                    If (_data.data(picturenum).PartsType <> 3) Then
+                    If (_data.data(picturenum).PartsType <> TYPE_3D) Then
                         _data.data(picturenum).ZoomX *= rate
                     End If
                 End If
@@ -691,12 +691,12 @@ Partial Public Class frmMain
             ' insert 1.1.2.0 ;
             For i As Integer = 1 To listParts.SelectedIndices.Count - 1
                 Dim picturenum As Integer = listParts.SelectedIndices(i)
-                If (_data.data(id).PartsType = 3) Then
-                    If (_data.data(picturenum).PartsType = 3) Then
+                If (_data.data(id).PartsType = TYPE_3D) Then
+                    If (_data.data(picturenum).PartsType = TYPE_3D) Then
                         _data.data(picturenum).ZoomY *= rate
                     End If
                 Else
-                    If (_data.data(picturenum).PartsType <> 3) Then
+                    If (_data.data(picturenum).PartsType <> TYPE_3D) Then
                         _data.data(picturenum).ZoomY *= rate
                     End If
                 End If
@@ -733,12 +733,12 @@ Partial Public Class frmMain
             ' insert 1.1.2.0 ;
             For i As Integer = 1 To listParts.SelectedIndices.Count - 1
                 Dim picturenum As Integer = listParts.SelectedIndices(i)
-                If (_data.data(id).PartsType = 3) Then
-                    If (_data.data(picturenum).PartsType = 3) Then
+                If (_data.data(id).PartsType = TYPE_3D) Then
+                    If (_data.data(picturenum).PartsType = TYPE_3D) Then
                         _data.data(picturenum).ZoomZ *= rate
                     End If
                 Else
-                    If (_data.data(picturenum).PartsType <> 3) Then
+                    If (_data.data(picturenum).PartsType <> TYPE_3D) Then
                         _data.data(picturenum).ZoomZ *= rate
                     End If
                 End If

@@ -10,7 +10,7 @@ Partial Public Class frmMain
     ''' </summary>
     Public Sub updateColor(ByVal id As Integer)
         With data(id)
-            If .PartsType = 3 Then
+            If .PartsType = TYPE_3D Then
                 If .plateTexture IsNot Nothing Then
                     createWorkBitmap(id)
                     .plateTexture.updateTexture(DD.dev, .bmp)
@@ -473,7 +473,7 @@ Partial Public Class frmMain
         For i As Integer = 0 To data.Length - 1
             ' Only type 1 parts and parts with a plate texture follow their source file. Parts
             ' whose file is missing are skipped and keep their current bitmap.
-            If data(i).PartsType = 1 Or data(i).plateTexture IsNot Nothing Then
+            If data(i).PartsType = TYPE_PICTURE Or data(i).plateTexture IsNot Nothing Then
 
                 Dim filePath As String = sozai_path & "\" & data(i).FileName
 

@@ -63,7 +63,7 @@ Module mMouseControl
         End If
         '複数選択 or ctrl or shift
         If count >= 2 Or ctrl Or alt Or shift _
-        Or d.PartsType = 3 Then
+        Or d.PartsType = TYPE_3D Then
             ' Several parts, a held modifier or PartsType 3 always mean a whole-part drag. Edge
             ' resizing is only offered for one part with no modifier.
             mouseState = eMouseState.Drag
@@ -89,8 +89,8 @@ Module mMouseControl
                 ' Only PartsType 1 or 2 with exactly one selected part starts an edge resize.
                 ' Otherwise moving_id -1 keeps com_MouseMove in hover mode. zooming_S is set only
                 ' here, and mMC_Parts_ReSize measures the start size from it.
-                If d.PartsType = 1 _
-                Or d.PartsType = 2 Then
+                If d.PartsType = TYPE_PICTURE _
+                Or d.PartsType = TYPE_TEXT Then
                     If count = 1 Then
                         moving_S = p
                         moving_DEF = New Vector3(d.X, d.Y, d.Z)
@@ -198,7 +198,7 @@ Module mMouseControl
             '移動中ではない
             '複数選択 or ctrl or shift
             If count >= 2 Or ctrl Or alt Or shift _
-            Or _data.data(id).PartsType = 3 Then
+            Or _data.data(id).PartsType = TYPE_3D Then
 
                 mouseState = eMouseState.Drag
                 Select Case mouseState

@@ -14,7 +14,7 @@ Module mMouseControl_Main
 
         ' PartsType 3 moves 1/100 unit per pixel with Y inverted. For example, 50 px right and 20
         ' px down changes X by +0.5 and Y by -0.2.
-        If d.PartsType = 3 Then
+        If d.PartsType = TYPE_3D Then
 
             d.X = moving_DEF.X + (moving_E.X - moving_S.X) / 100
             d.Y = moving_DEF.Y - (moving_E.Y - moving_S.Y) / 100
@@ -29,13 +29,13 @@ Module mMouseControl_Main
         If frmMain.listParts.SelectedIndices.Count >= 2 Then
             For cnt As Integer = 1 To frmMain.listParts.SelectedIndices.Count - 1
                 Dim id As Integer = frmMain.listParts.SelectedIndices(cnt)
-                If d.PartsType = 3 Then
-                    If _data.data(id).PartsType = 3 Then
+                If d.PartsType = TYPE_3D Then
+                    If _data.data(id).PartsType = TYPE_3D Then
                         _data.data(id).X += p_x
                         _data.data(id).Y += p_y
                     End If
                 Else
-                    If _data.data(id).PartsType <> 3 Then
+                    If _data.data(id).PartsType <> TYPE_3D Then
                         _data.data(id).X += p_x
                         _data.data(id).Y += p_y
                     End If
@@ -53,7 +53,7 @@ Module mMouseControl_Main
     Public Sub mMC_Parts_PosZ(ByRef d As _data.stData)
         Dim p_z As Single = d.Z
 
-        If d.PartsType = 3 Then
+        If d.PartsType = TYPE_3D Then
             ' A vertical drag changes depth. For PartsType 3 it moves 1/100 unit per pixel, and
             ' dragging up raises Z.
             d.Z = moving_DEF.Z - (moving_E.Y - moving_S.Y) / 100
@@ -64,12 +64,12 @@ Module mMouseControl_Main
         If frmMain.listParts.SelectedIndices.Count >= 2 Then
             For cnt As Integer = 1 To frmMain.listParts.SelectedIndices.Count - 1
                 Dim id As Integer = frmMain.listParts.SelectedIndices(cnt)
-                If d.PartsType = 3 Then
-                    If _data.data(id).PartsType = 3 Then
+                If d.PartsType = TYPE_3D Then
+                    If _data.data(id).PartsType = TYPE_3D Then
                         _data.data(id).Z += p_z
                     End If
                 Else
-                    If _data.data(id).PartsType <> 3 Then
+                    If _data.data(id).PartsType <> TYPE_3D Then
                         _data.data(id).Z += p_z
                     End If
                 End If
@@ -180,7 +180,7 @@ Module mMouseControl_Main
             If old_zoomy <> 0 Then b_zy = d.ZoomY / old_zoomy
             For cnt As Integer = 1 To frmMain.listParts.SelectedIndices.Count - 1
                 Dim id As Integer = frmMain.listParts.SelectedIndices(cnt)
-                If _data.data(id).PartsType <> 3 Then
+                If _data.data(id).PartsType <> TYPE_3D Then
                     _data.data(id).ZoomX *= b_zx
                     _data.data(id).ZoomY *= b_zy
                     If frmMain.chkAspect.Checked Then
@@ -206,7 +206,7 @@ Module mMouseControl_Main
 
         ' PartsType 3 turns about X and Y by the horizontal and vertical offsets, one degree per
         ' pixel, subtracted from the start angle. Mod keeps the sign, so -400 px gives -40.
-        If d.PartsType = 3 Then
+        If d.PartsType = TYPE_3D Then
             angleX = tmpx Mod 360
             angleY = tmpy Mod 360
 
@@ -233,13 +233,13 @@ Module mMouseControl_Main
         If frmMain.listParts.SelectedIndices.Count >= 2 Then
             For cnt As Integer = 1 To frmMain.listParts.SelectedIndices.Count - 1
                 Dim id As Integer = frmMain.listParts.SelectedIndices(cnt)
-                If d.PartsType = 3 Then
-                    If _data.data(id).PartsType = 3 Then
+                If d.PartsType = TYPE_3D Then
+                    If _data.data(id).PartsType = TYPE_3D Then
                         _data.data(id).AngleX = _com.getAngle(_data.data(id).AngleX - old)
                         _data.data(id).AngleY = _com.getAngle(_data.data(id).AngleY - old_y)
                     End If
                 Else
-                    If _data.data(id).PartsType <> 3 Then
+                    If _data.data(id).PartsType <> TYPE_3D Then
                         _data.data(id).AngleX = _com.getAngle(_data.data(id).AngleX - old)
                     End If
                 End If

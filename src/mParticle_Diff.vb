@@ -75,7 +75,7 @@ Module mParticle_Diff
             postable.X = Geometry.DegreeToRadian(postable.X)
             postable.Y = Geometry.DegreeToRadian(postable.Y)
             postable.Z = Geometry.DegreeToRadian(postable.Z)
-            If (ani.type_particle.PartsType = 3) Then
+            If (ani.type_particle.PartsType = TYPE_3D) Then
                 mat.Multiply(Matrix.RotationYawPitchRoll(postable.Y, postable.X, postable.Z))
             Else
                 mat.Multiply(Matrix.RotationZ(postable.X))

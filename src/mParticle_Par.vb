@@ -81,7 +81,7 @@ Module mParticle_Par
             postable.Z = Geometry.DegreeToRadian(postable.Z)
             ' PartsType 3 turns in 3D (Y is yaw, X pitch, Z roll); any other type turns only about
             ' Z by X, so Y and Z do not steer.
-            If (ani.type_particle.PartsType = 3) Then
+            If (ani.type_particle.PartsType = TYPE_3D) Then
                 mat.Multiply(Matrix.RotationYawPitchRoll(postable.Y, postable.X, postable.Z))
             Else
                 mat.Multiply(Matrix.RotationZ(postable.X))
