@@ -579,25 +579,25 @@ Module _data
                         str &= "," & .act_type
                         ' Step types 0 and 6 share the move payload. A type not listed here writes
                         ' no payload field.
-                        If .act_type = 0 Then
+                        If .act_type = ACT_MOVE Then
                             str &= "," & .type_move.getString
-                        ElseIf .act_type = 6 Then
+                        ElseIf .act_type = ACT_MOVE2 Then
                             str &= "," & .type_move.getString
-                        ElseIf .act_type = 1 Then
+                        ElseIf .act_type = ACT_ROTATE Then
                             str &= "," & .type_rotate.getString
-                        ElseIf .act_type = 2 Then
+                        ElseIf .act_type = ACT_SCALE Then
                             str &= "," & .type_scale.getString
-                        ElseIf .act_type = 5 Then
+                        ElseIf .act_type = ACT_PATTERN Then
                             str &= "," & .type_pattern.getString
-                        ElseIf .act_type = 4 Then
+                        ElseIf .act_type = ACT_COLOR Then
                             str &= "," & .type_color.getString
-                        ElseIf .act_type = 7 Then
+                        ElseIf .act_type = ACT_MOUSE Then
                             str &= "," & .type_mouse.getString
-                        ElseIf .act_type = 3 Then
+                        ElseIf .act_type = ACT_OTHER Then
                             str &= "," & .type_other.getString
-                        ElseIf .act_type = 8 Then
+                        ElseIf .act_type = ACT_PARTICLE Then
                             str &= "," & .type_particle.getString
-                        ElseIf .act_type = 9 Then
+                        ElseIf .act_type = ACT_EFFECT Then
                             str &= "," & .type_effect.getString
                         End If
 

@@ -77,7 +77,7 @@ Module frmAnime_7_Mouse
         Dim i As Integer = frmAnime.listAnime.SelectedIndex
         If i < 0 Then Exit Sub
         ' Markers are drawn only for entries whose act_type is 7.
-        If frmAnime_m.anime(i).act_type <> 7 Then Exit Sub
+        If frmAnime_m.anime(i).act_type <> ACT_MOUSE Then Exit Sub
 
         With frmAnime_m.anime(i).type_mouse
             If mMouse_Marker = MOUSE_MARKER_DOT Then
