@@ -251,7 +251,7 @@ Public Class cModelMesh
                 Z.imageFile = imageFile
                 mTexture_Set(Z.texture(0), imageFile)
             Else
-                For i As Integer = 0 To CType(Z.texture.Length - 1, Integer)
+                For i As Integer = 0 To Z.texture.Length - 1
                     Dim s As String = model_path & "\" & exMatels(i).TextureFilename
                     mTexture_Set(Z.texture(i), s)
                 Next

@@ -46,9 +46,9 @@ Partial Public Class frmMain
                 ' colour is matched against the coloured pixels, not the source pixels.
                 If .chkMainColor = True Then
                     c = Color.FromArgb(255, _
-                                       CType(.MainColor.R, Integer), _
-                                       CType(.MainColor.G, Integer), _
-                                       CType(.MainColor.B, Integer))
+                                       .MainColor.R, _
+                                       .MainColor.G, _
+                                       .MainColor.B)
                     mBitmap_MakeColor(.bmp, c)
                 Else
                     c = Color.Black
