@@ -283,9 +283,7 @@ Module _vrt5
         Else
             ' After the part loop, start is one past the last part loaded. With start 0 and the
             ' marker at w(10), parts are w(2) to w(9) and data is trimmed to 0..7.
-            If ANIME > 0 Then
-                ReDim Preserve data(start - 1)
-            End If
+            ReDim Preserve data(start - 1)
         End If
 
     End Sub

@@ -374,9 +374,7 @@ Module _vrt7
                 ReDim Preserve data(data.Length - 2)
             End If
         Else
-            If anime_start > 0 Then
-                ReDim Preserve data(start - 1)
-            End If
+            ReDim Preserve data(start - 1)
 
         End If
 
