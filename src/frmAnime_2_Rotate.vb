@@ -124,7 +124,7 @@ Module frmAnime_2_Rotate
                         End With
                     End If
                     Dim w_frame As Integer = ani.getActFrame
-                    If ani.w_count - 1 <= w_frame Then
+                    If ani.w_count <= Math.Max(w_frame, 1) Then
                         Dim w_max_frame As Integer
                         ' A frame count of 0 is treated as 1. This keeps the division finite and
                         ' applies the whole difference on the first frame.

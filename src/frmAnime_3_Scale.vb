@@ -108,9 +108,9 @@ Module frmAnime_3_Scale
                 End If
 
                 Dim chkCount As Integer = ani.getActFrame()
-                ' Interpolation runs only while w_count is at most chkCount + 1. After that the
-                ' zoom is left as it stands.
-                If chkCount >= ani.w_count - 1 Then
+                ' Interpolation runs only while w_count is at most chkCount (at least 1), so the
+                ' last step lands on the target. After that the zoom is left as it stands.
+                If Math.Max(chkCount, 1) >= ani.w_count Then
                     Dim one_chk As Integer
                     ' one_chk is kept at 1 or more so the division below never divides by zero or
                     ' a negative.

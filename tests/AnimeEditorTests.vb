@@ -161,6 +161,35 @@ Public Class AnimeEditorTests
                                 a.listAnime.SelectedIndex = 1
                                 Assert.Equal(2, a.tabType.SelectedIndex)
                                 Assert.Equal(90D, a.numRotate_X.Value)
+
+                                ' A step run after the end of a step that waits 2 frames on step 0
+                                ' gets its 4 frames plus one; scale and rotate still end on target.
+                                a.btnAdd.PerformClick()
+                                a.chkStartType.Checked = True
+                                a.cmbType1_No.SelectedIndex = 0
+                                a.numType0_StartFrame.Value = 2
+                                a.numType0_ActFrame.Value = 4
+                                For Each tab As Integer In {3, 2}
+                                    a.btnAdd.PerformClick()
+                                    a.cmbTarget.SelectedIndex = 1
+                                    a.chkStartType.Checked = True
+                                    a.cmbType1_No.SelectedIndex = 2
+                                    a.cmbType1_SE.SelectedIndex = 1
+                                    a.numType0_StartFrame.Value = 1
+                                    a.numType0_ActFrame.Value = 4
+                                    a.tabType.SelectedIndex = tab
+                                Next
+                                a.chkRotate_X.Checked = True
+                                a.numRotate_X.Value = 90
+                                a.listAnime.SelectedIndex = 3
+                                a.chkScale_X.Checked = True
+                                a.numScale_X.Value = 300
+                                a.btnStop.PerformClick()
+                                For i As Integer = 1 To 9
+                                    a.btnNext.PerformClick()
+                                Next
+                                Assert.Equal(300.0F, frmAnime_m.data_ani_draw(1).ZoomX)
+                                Assert.Equal(90.0F, frmAnime_m.data_ani_draw(1).AngleX)
                             End Sub)
                End Sub)
     End Sub
