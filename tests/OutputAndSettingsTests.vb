@@ -106,15 +106,27 @@ Public Class OutputAndSettingsTests
                    Dim p As String = Ui.TempFile("none.png")
                    Ui.AnswerNextDialog("Cancel")
                    f.元の大きさで出力ToolStripMenuItem.PerformClick()
-                   _com.dispose_data()
-                   Dim told As Boolean = False
-                   onModal(Function(m) Ui.ControlsOf(m).OfType(Of Button)().Any(Function(b) b.Text = "OK"),
-                           Sub(m)
-                               told = True
-                               m.Close()
-                           End Sub)
+                   ' A part that can't be drawn (split into 0 columns) is told as a failure, not saved.
+                   Dim png As String = Ui.TempFile("part.png")
+                   Using b As New Bitmap(8, 8) : b.Save(png, Imaging.ImageFormat.Png) : End Using
+                   f.listParts.SelectedIndex = 0
+                   Ui.AnswerNextDialog("Open", png)
+                   f.chkPicture.Checked = True
+                   _data.data(0).DivW = 0
+                   Dim told As Integer = 0
+                   Dim tell As Action = Sub() onModal(Function(m) Ui.ControlsOf(m).OfType(Of Button)().Any(Function(b) b.Text = "OK"),
+                                                      Sub(m)
+                                                          told += 1
+                                                          m.Close()
+                                                      End Sub)
+                   Ui.AnswerNextDialog("Save", p)
+                   tell()
                    f.元の大きさで出力ToolStripMenuItem.PerformClick()
-                   Assert.True(told)
+                   Assert.Equal(1, told)
+                   _com.dispose_data()
+                   tell()
+                   f.元の大きさで出力ToolStripMenuItem.PerformClick()
+                   Assert.Equal(2, told)
                    Assert.Empty(IO.Directory.GetFiles(IO.Path.GetDirectoryName(p)))
                End Sub)
     End Sub

@@ -77,6 +77,25 @@ Public Class SlipTests
                End Sub)
     End Sub
     <Fact>
+    Sub EditorDrawingErrorClosesTheSceneSoTheNextFrameBegins()
+        Ui.Run(Sub()
+                   Ui.Main()
+                   ' A picture split into 0 columns makes its draw throw.
+                   Dim p As New _data.stData("p")
+                   p.PartsType = _com.TYPE_PICTURE
+                   p.spr = New cSprite(mDX_Define.DD.dev, New Bitmap(8, 8))
+                   p.DivW = 0
+                   frmAnime_m.data_ani_draw = New _data.stData() {p}
+                   frmAnime_m.drawPriority_ani = New Integer() {0}
+                   Dim box As Timer = Ui.AnswerNextDialog("OK")
+                   frmAnime_m.Render_Anime()
+                   Assert.False(box.Enabled)
+                   frmAnime_m.Render_Anime_Save()
+                   Assert.True(mDX_Define.DD.Begin())
+                   mDX_Define.DD.EndScene()
+               End Sub)
+    End Sub
+    <Fact>
     Sub ParticleDrawLoopLooksAtThePartItDraws()
         Ui.Run(Sub()
                    Ui.Main()
