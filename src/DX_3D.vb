@@ -293,9 +293,14 @@ Public Class DX_3D
         ' Only the depth buffer is cleared, so the color argument has no effect.
         dev.Clear(ClearFlags.ZBuffer, Color.Black, 1.0F, 0)
     End Sub
+    ''' <summary>
+    ''' True from a successful Begin until EndScene.
+    ''' </summary>
+    Private sceneBegun As Boolean = False
     Public Function Begin() As Boolean
         Try
             dev.BeginScene()
+            sceneBegun = True
             '書き込み開始
             Return True
         Catch ex As Exception
@@ -305,6 +310,13 @@ Public Class DX_3D
     End Function
     Public Sub EndScene()
         dev.EndScene()
+        sceneBegun = False
+    End Sub
+    ''' <summary>
+    ''' For a frame that failed part way: a scene left open would make every later Begin fail.
+    ''' </summary>
+    Public Sub EndSceneIfBegun()
+        If sceneBegun Then EndScene()
     End Sub
     Public Sub Present(ByRef lost As Boolean)
         Try

@@ -21,7 +21,6 @@ Module _com_render
 
             End Try
         End If
-        Dim sceneBegun As Boolean = False
         Try
             Dim index As Integer = frmMain.listParts.SelectedIndex
             ' The timer is off while a frame is drawn so a tick cannot start another one; Finally
@@ -32,7 +31,6 @@ Module _com_render
                 frmMain.tickDraw.Enabled = True
                 Exit Sub
             End If
-            sceneBegun = True
 
             'メイン画面への描画設定（描画ターゲットのリセットとクリア）
             DD.setTarget_main()
@@ -51,7 +49,6 @@ Module _com_render
             draw_light_marker()
             'シーンの描画を終了
             DD.EndScene()
-            sceneBegun = False
             present()
             ' The preview window is drawn only after the main frame has been presented.
             If frmPreview IsNot Nothing Then
@@ -60,8 +57,7 @@ Module _com_render
                 End If
             End If
         Catch ex As Exception
-            ' A scene left open would make every later Begin fail.
-            If sceneBegun Then DD.EndScene()
+            DD.EndSceneIfBegun()
         Finally
             frmMain.tickDraw.Enabled = True
         End Try
@@ -76,7 +72,6 @@ Module _com_render
             present()
             Exit Sub
         End If
-        Dim sceneBegun As Boolean = False
         Try
 
             setTimerEnable(False)
@@ -85,20 +80,18 @@ Module _com_render
                 setTimerEnable(True)
                 Exit Sub
             End If
-            sceneBegun = True
             'メイン画面への描画設定（描画ターゲットのリセットとクリア）
             DD.setTarget_main()
             DD.clear(_data.backC)
             draw_parts(_data.data, _data.drawPriority)
             'シーンの描画を終了
             DD.EndScene()
-            sceneBegun = False
             present()
             setTimerEnable(True)
         Catch ex As Exception
             ' The scene is closed and the error goes to the caller, so a half-drawn frame is not
             ' saved as the image.
-            If sceneBegun Then DD.EndScene()
+            DD.EndSceneIfBegun()
             Throw
         Finally
             setTimerEnable(True)

@@ -932,7 +932,6 @@ Module frmAnime_m
             present_anime()
             Exit Sub
         End If
-        Dim sceneBegun As Boolean = False
         Try
 
             ' n is the target part index from cmbTarget, or -1 when no action is selected. It
@@ -947,7 +946,6 @@ Module frmAnime_m
                 Exit Sub
 
             End If
-            sceneBegun = True
 
             ''パーツの描画
             If backClear_f Then DD.clear(backC)
@@ -977,14 +975,12 @@ Module frmAnime_m
 
             'サーフェス切り替え
             DD.EndScene()
-            sceneBegun = False
             '表示
             present_anime()
             setTimerEnable_Anime(True)
 
         Catch ex As Exception
-            ' A scene left open would make every later Begin fail.
-            If sceneBegun Then DD.EndScene()
+            DD.EndSceneIfBegun()
             MsgBox("画面描画中にエラーが発生しました")
         End Try
     End Sub
@@ -1199,7 +1195,6 @@ Module frmAnime_m
             Application.DoEvents()
             Exit Sub
         End If
-        Dim sceneBegun As Boolean = False
         Try
 
 
@@ -1207,13 +1202,11 @@ Module frmAnime_m
             If Not DD.Begin() Then
                 Exit Sub
             End If
-            sceneBegun = True
             DD.clear(backC)
             draw_parts(data_ani_draw, drawPriority_ani, -1)
             DD.EndScene()
         Catch ex As Exception
-            ' The scene is still closed, so the next frame can begin.
-            If sceneBegun Then DD.EndScene()
+            DD.EndSceneIfBegun()
         End Try
     End Sub
     Private Sub present_anime()
