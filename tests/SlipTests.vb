@@ -74,6 +74,7 @@ Public Class SlipTests
                    End Try
                    Assert.True(anime.tickAnime.Enabled)
                    Assert.False(f.tickDraw.Enabled)
+                   anime.tickAnime.Enabled = False
                End Sub)
     End Sub
     <Fact>
@@ -89,8 +90,9 @@ Public Class SlipTests
                    frmAnime_m.drawPriority_ani = New Integer() {0}
                    Dim box As Timer = Ui.AnswerNextDialog("OK")
                    frmAnime_m.Render_Anime()
-                   Assert.False(box.Enabled)
                    frmAnime_m.Render_Anime_Save()
+                   frmAnime_m.data_ani_draw(0).DivW = 1
+                   Assert.False(box.Enabled)
                    Assert.True(mDX_Define.DD.Begin())
                    mDX_Define.DD.EndScene()
                End Sub)
