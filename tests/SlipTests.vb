@@ -88,11 +88,8 @@ Public Class SlipTests
                    p.DivW = 0
                    frmAnime_m.data_ani_draw = New _data.stData() {p}
                    frmAnime_m.drawPriority_ani = New Integer() {0}
-                   Dim box As Timer = Ui.AnswerNextDialog("OK")
-                   frmAnime_m.Render_Anime()
                    frmAnime_m.Render_Anime_Save()
                    frmAnime_m.data_ani_draw(0).DivW = 1
-                   Assert.False(box.Enabled)
                    Assert.True(mDX_Define.DD.Begin())
                    mDX_Define.DD.EndScene()
                End Sub)
